@@ -1,0 +1,444 @@
+Imports ADODB
+
+Imports C1.Win.C1FlexGrid
+Imports C1.Win.C1FlexGrid.Classic
+Imports C1.Win.C1Sizer
+
+Partial Public Class fmAP403
+    Inherits System.Windows.Forms.Form
+
+    Private Const FGTMP_ItemNote As Integer = 10
+    Private Sub CmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdOK.Click
+        Dim mvIndex, mvNoByDate, mvFgRow, mvCustom2 As Object
+        Dim mvMsg, mvNo As String
+        Dim mrProdH As PRODH
+        Dim mrProdI As PRODI
+        Dim mvProdDateC, mvProdIDC, mvProdTimeC, mvAddProdI As Object
+
+        On Error GoTo ErrHandle
+        mvMsg = ""
+        mvNo = ""
+
+        ' Row 0 is the grid header, so one row means no items.
+        If fgTmp.Rows <= 1 Then
+            mvMsg = bmBase._T("沒有菜式資料", "") & "?"
+            DisplblMsg(lblMsg, mvMsg, 0)
+            GoTo EndProc
+        End If
+        If gvCustApp = "MILK" Then
+            If msProdType = "" Then
+                mvMsg = bmBase._T("請選擇生產類型", "")
+                DisplblMsg(lblMsg, mvMsg, 0)
+                GoTo EndProc
+            End If
+        End If
+
+        If gvCustApp = "MILK" Then
+            Dim lvRow1 As Integer
+            Dim mvTypeNo As Integer
+            Dim msItemName As String
+            For lvRow1 = 1 To fgTmp.Rows - 1
+                mvTypeNo = ValFS(fgTmp(lvRow1, 8))  'Type
+                msItemName = fgTmp(lvRow1, 1)
+                ' Under production, every row must have a type number of 900 or more, or nothing
+                ' is saved.
+                If msProdType = "生產" Then
+                    If mvTypeNo < 900 Then
+                        mvMsg = "生產類型:生產" & vbNewLine
+                        mvMsg = mvMsg & "未允許的品項類別編號:" & mvTypeNo & vbNewLine
+                        mvMsg = mvMsg & "品項名稱:" & msItemName & vbNewLine
+                        mvMsg = mvMsg & "無法寫入生產資料,請檢查!"
+                        frmMsg.ShowMsg(mvMsg, "", False)
+                        GoTo EndProc
+                    End If
+                End If
+            Next
+        End If
+
+        mrProdH = New PRODH
+        mrProdI = New PRODI
+        mvProdDateC = CVDate(mvProdDate)
+        ' The current time is used even when an existing batch is being changed, so an edited
+        ' batch is re-stamped.
+        mvProdTimeC = FormatFS(Now, "hh:mm")
+
+        txtProdTime.Text = mvProdTimeC
+
+        mvProdIDC = cmdProdID.Tag
+
+        ' The form is disabled during the save; EndProc re-enables it on every path, including
+        ' errors.
+        Me.Enabled = False
+        Me.Cursor = Cursors.WaitCursor
+
+        mvNoByDate = "PROD"
+        ' An empty Tag means a new batch, which gets a new number and a header; a queried batch
+        ' keeps its ID.
+        If cmdProdID.Tag = "" Then
+            If mvProdTimeC = "" Then
+                mvProdTimeC = FormatFS(Now, "hh:mm")
+            End If
+            mvCustom2 = FormatFS(mvProdDate, "yyyyMMdd")
+            '取自動編號
+            If FitsDB.goFC.GetNextXXNo(mvNoByDate, mvCustom2, mvIndex, mvNo) = False Then
+                mvMsg = bmBase._T("自動編號程序錯誤", "")
+                DisplblMsg(lblMsg, mvMsg, 0)
+                GoTo EndProc
+            End If
+
+            ' For a yyyyMMdd value, Mid from position 3 gives yyMMdd, so index 7 gives "P" +
+            ' yyMMdd + "-07"; an index above 99 gives three digits.
+            mvProdIDC = "P" & Mid(mvCustom2, 3, 6) & "-" & FormatFS(mvIndex, "00")
+
+            mrProdH.OPDate = mvProdDate
+            mrProdH.ProdID = mvProdIDC
+            mrProdH.ProdTime = mvProdTimeC
+            mrProdH.UserID = gUserID
+            mrProdH.POSID = gPOSID
+            mrProdH.StoreID = gStoreID
+            mrProdH.Remark = ""
+            If mrProdH.AddNew(FitsDB.goFC) = False Then
+                mvMsg = bmBase._T("寫入生產記錄主檔失敗", "")
+                DisplblMsg(lblMsg, mvMsg, 0)
+                GoTo EndProc
+            End If
+        Else
+            mvMsg = bmBase._T("是否確定要修改本批次資料", "") & "?"
+            If frmSure.ShowMsg(mvMsg, "", 1) = False Then
+                GoTo EndProc
+            End If
+            ' Only the ProdI lines are removed, matched by ProdID alone; the header stays, and the
+            ' same ProdID is reused for the rewritten lines.
+            DelProdID(mvProdIDC)
+        End If
+        '逐項寫入狀化檔
+        mvAddProdI = True
+        ' Rows are written one at a time with nothing here undoing earlier rows, so a stop partway
+        ' through leaves the rows before it saved.
+        For mvFgRow = 1 To fgTmp.Rows - 1
+            mrProdI.ProdID = mvProdIDC
+            mrProdI.OPDate = mvProdDate
+            mrProdI.ProdTime = mvProdTimeC
+            mrProdI.POSID = gPOSID
+            mrProdI.StoreID = gStoreID
+            mrProdI.Remark = ""
+            mrProdI.TypeNo = ValFS(fgTmp(mvFgRow, 8))   '類別ID
+            mrProdI.ListNo = ValFS(fgTmp(mvFgRow, 0))   '順序號
+            mrProdI.ItemName = fgTmp(mvFgRow, 1)
+            mrProdI.ItemType = fgTmp(mvFgRow, 7)
+            mrProdI.Price = fgTmp(mvFgRow, 5)
+            mrProdI.Qty = fgTmp(mvFgRow, 3)
+            mrProdI.Amt = fgTmp(mvFgRow, 4)
+            If gvCustApp = "MILK" Then
+                If msProdType = "耗損" Then
+                    mrProdI.PriceCap = "下架"
+                    mrProdI.PriceType = "5"
+                Else
+                    If msProdType = "轉出" Then
+                        mrProdI.PriceCap = msProdType
+                        mrProdI.PriceType = "3"
+                    Else
+                        ' A reloaded write-off batch sets msProdType to "下架", not "耗損", so it
+                        ' comes here and keeps PriceCap "下架" with the row's stored PriceType.
+                        If msProdType = "生產" Then
+                            mrProdI.PriceCap = msProdType
+                            mrProdI.PriceType = "1"
+                        Else
+                            '輸入類型(原計算項PriceCap對應PriceType)
+                            mrProdI.PriceCap = msProdType
+                            mrProdI.PriceType = fgTmp(mvFgRow, 6)
+                        End If
+                    End If
+                End If
+            Else
+                mrProdI.PriceCap = fgTmp(mvFgRow, 2)
+                mrProdI.PriceType = fgTmp(mvFgRow, 6)
+            End If
+            ' For MILK, every line gets the same store remark from msOutStore instead of the row's
+            ' own note.
+            If gvCustApp = "MILK" Then
+                mrProdI.Remark = msOutStore
+            Else
+                mrProdI.Remark = fgTmp(mvFgRow, FGTMP_ItemNote)
+            End If
+            ' Zero-quantity rows are dropped, so they do not come back when the batch is queried
+            ' again.
+            If ValFS(mrProdI.Qty) = 0 Then
+                GoTo NextRow
+            End If
+            ' Price times Qty must equal Amt exactly, so a row whose amount was rounded stops the
+            ' save at that row, after the header and earlier rows are already written.
+            If mrProdI.Price * mrProdI.Qty <> mrProdI.Amt Then
+                mvMsg = "生產批次:" & mvProdIDC & "/金額錯誤-品項:" & mrProdI.ItemName
+                DisplblMsg(lblMsg, mvMsg, 0)
+                WriteLog(mvMsg)
+                GoTo EndProc
+            End If
+            If mrProdI.AddNew(FitsDB.goFC) = False Then
+                mvMsg = bmBase._T("新增生產記錄明細檔失敗", "") & "."
+                DisplblMsg(lblMsg, mvMsg, 0)
+                GoTo EndProc
+            End If
+NextRow:
+        Next mvFgRow
+        mvAddProdI = False
+        mvMsg = bmBase._T("新增生產記錄明細", "") & ":" & mvProdIDC
+        WriteAPLog("AP403", bmBase._T("生產資料輸入", ""), mvMsg, Nothing)
+        '資料已寫入庫
+        ClearWorkData()
+        ' After a save, the next batch defaults back to the operating date.
+        If mvProdDate = gOPDate Then
+        Else
+            mvProdDate = gOPDate
+        End If
+
+        mvMsg = bmBase._T("生產批次", "") & ":" & mvProdIDC & bmBase._T("已寫入", "")
+        DisplblMsg(lblMsg, mvMsg, 0)
+
+EndProc:
+        ' Cleanup must run even if one of these steps throws.
+        On Error Resume Next
+        Me.Enabled = True
+        Me.Cursor = Cursors.Default
+        fgTmp.Focus()
+        If gvCustApp = "MILK" Then
+            cmdProdType.Text = "輸入類型"
+        End If
+        Exit Sub
+ErrHandle:
+        ErrorProc("CmdOK_Click")
+        GoTo EndProc
+        Resume Next
+    End Sub
+    Private Sub cmdProdID_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdProdID.Click
+        Dim mvLocate, mvMsg As String
+        Dim mvDate As Object
+        On Error GoTo ErrHandle
+        mvLocate = ""
+        mvMsg = ""
+
+        ' MILK batches are always entered on the date already set; the date cannot be changed.
+        If gvCustApp = "MILK" Then
+            mvMsg = vbNewLine & "不可更換日期"
+            frmMsg.ShowMsg(mvMsg, "", False)
+            GoTo EndProc
+        End If
+        If frmDate.PickDate("", "") = False Then
+            GoTo EndProc
+        End If
+
+        mvDate = frmDate.DatePicked
+        If IsDate(mvDate) = False Then
+            GoTo EndProc
+        End If
+        mvProdDate = FormatFS(mvDate, gCalendar)
+        gvNoByDate = FormatFS(mvDate, "yyyyMMdd")
+        cmdProdID.Text = bmBase._T("生產日期", "") & ":" & vbNewLine & mvProdDate
+        ' Clearing the Tag makes the next save create a new batch instead of replacing the queried
+        ' one.
+        cmdProdID.Tag = ""
+
+        fgTmp.Rows = 1
+        txtProdTime.Text = ""
+        CalcTotal()
+        If gvCustApp = "LORROREN" Then
+            CmdOK.Visible = True
+            lblMsg.Text = ""
+        End If
+EndProc:
+        On Error Resume Next
+        fgTmp.Focus()
+        Exit Sub
+ErrHandle:
+        ErrorProc("cmdProdID_Click")
+        GoTo EndProc
+        Resume Next
+    End Sub
+    Private Sub cmdQuery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuery.Click
+        Dim mvMsg As String, mvLocate As String
+        Dim mvRs As FitsRS
+        Dim mvIDByDay, mvProdTime As Object
+        Dim mvPriceCap As Object
+        On Error GoTo ErrHandle
+        mvMsg = ""
+        mvLocate = ""
+
+        ' Only batches with at least one saved line are listed, because batches are read from
+        ' ProdI, and rows with zero Qty are never saved.
+        vSQL = "Select Distinct ProdID, ProdTime From ProdI "
+        vSQL = vSQL & " Where OPDate = " & goFC.QuotDate(mvProdDate)
+
+        mvRs = goFC.Execute(vSQL, 0)
+        If mvRs.EOF Then
+        Else
+            If frmCombo.PickRST(mvRs, mvIDByDay, mvProdTime, bmBase._T("生產批次", ""), bmBase._T("時間", "")) = False Then
+                GoTo EndProc
+            End If
+            cmdProdID.Text = bmBase._T("生產批次", "") & ":" & vbNewLine & mvIDByDay
+            cmdProdID.Tag = mvIDByDay
+            txtProdTime.Text = mvProdTime
+            vSQL = "Select *"
+            vSQL = vSQL & " FROM PRODI"
+            '修改1.0011-->按日期取出狀化資料
+            vSQL = vSQL & " Where OPDate = " & goFC.QuotDate(mvProdDate)
+            vSQL = vSQL & "   AND ProdID = " & QuotStr(mvIDByDay, False)
+            vSQL = vSQL & " Order By ListNo "
+
+            mvRs = goFC.Execute(vSQL, 0)
+
+            fgTmp.Rows = 1
+            Dim mvOutStore As Object
+            While mvRs.EOF = False
+                If gvCustApp = "MILK" Then
+                    mvPriceCap = mvRs!PriceCap
+                    msOutStore = mvRs!Remark
+                    If mvRs!PriceCap = "下架" Then
+                        mvOutStore = "損耗"
+                    Else
+                        mvOutStore = mvRs!PriceCap
+                    End If
+                Else
+                    mvOutStore = mvRs!PriceCap
+                End If
+                '顯示資料
+                Dim mvCustType1 As Object
+                ' The column order here must match what CmdOK_Click reads: 0 ListNo, 1 ItemName, 2
+                ' PriceCap, 3 Qty, 4 Amt, 5 Price, 6 PriceType, 7 ItemType, 8 TypeNo, 10 Remark.
+                mvCustType1 = mvRs!ListNo & vbTab
+                mvCustType1 = mvCustType1 & mvRs!ItemName & vbTab
+                mvCustType1 = mvCustType1 & mvOutStore & vbTab
+                mvCustType1 = mvCustType1 & mvRs!Qty & vbTab
+                mvCustType1 = mvCustType1 & mvRs!Amt & vbTab
+                mvCustType1 = mvCustType1 & mvRs!Price & vbTab
+                mvCustType1 = mvCustType1 & mvRs!PriceType & vbTab
+                mvCustType1 = mvCustType1 & mvRs!ItemType & vbTab
+                mvCustType1 = mvCustType1 & mvRs!TypeNo & vbTab
+                mvCustType1 = mvCustType1 & "P" & vbTab
+                mvCustType1 = mvCustType1 & mvRs!Remark
+
+                fgTmp.AddItem(mvCustType1)
+                fgTmp.Row = fgTmp.Rows - 1
+                ' Scrolls so the newest added row stays in view once the grid passes about six
+                ' rows.
+                If fgTmp.Row > 6 Then
+                    fgTmp.TopRow = fgTmp.Row
+                End If
+                mvRs.MoveNext()
+            End While
+            ' For LORROREN, a queried batch is read-only because OK is hidden; picking a date shows
+            ' it again.
+            If gvCustApp = "LORROREN" Then
+                CmdOK.Visible = False
+                mvMsg = bmBase._T("批次無法修改", "") & "."
+                DisplblMsg(lblMsg, mvMsg, 0)
+            End If
+
+            If gvCustApp = "MILK" Then
+                ' The mode comes from the last row read, and msOutStore comes from that row's
+                ' Remark; any other PriceCap leaves msProdType unchanged.
+                Select Case mvPriceCap
+                    Case "轉出"
+                        msProdType = "轉出"
+                        cmdProdType.Text = msProdType & vbLf & "(" & msOutStore & ")"
+                    Case "下架"
+                        msProdType = "下架"
+                        cmdProdType.Text = "損耗"
+                    Case "生產"
+                        msProdType = "生產"
+                        cmdProdType.Text = "生產"
+                End Select
+                DispMENUTYPE("")
+            End If
+        End If
+EndProc:
+        On Error Resume Next
+        CalcTotal()
+        Exit Sub
+ErrHandle:
+        ErrorProc("cmdQuery_Click")
+        GoTo EndProc
+        Resume Next
+    End Sub
+    ''' <summary>
+    ''' Returns True unless an error is raised; deleting no rows still counts as success.
+    ''' </summary>
+    Private Function DelProdID(ByVal pvProdID As Object) As Boolean
+        Dim mvMsg, mvLocate As String
+        On Error GoTo ErrHandle
+        mvMsg = ""
+        mvLocate = ""
+        DelProdID = False
+        'Delete ProdI
+        vSQL = " Delete From ProdI"
+        ' The match is on ProdID only, not on date, so lines with this ID on any date are removed.
+        vSQL = vSQL & " Where ProdID = " & QuotStr(pvProdID, False)
+        goFC.Execute(vSQL, 0)
+
+        mvMsg = bmBase._T("刪除生產資料", "") & ":" & pvProdID
+        WriteAPLog("AP403", bmBase._T("生產資料輸入", ""), mvMsg, Nothing)
+
+        DelProdID = True
+EndProc:
+        On Error Resume Next
+        Exit Function
+ErrHandle:
+        ErrorProc("fmBK0403_DelProdID")
+        GoTo EndProc
+        Resume Next
+        Exit Function
+    End Function
+    Private Sub cmdReturn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdReturn.Click
+        Dim mvMsg As String, mvLocate As String, mvProdID As Object
+        On Error GoTo ErrHandle
+        mvMsg = ""
+        mvLocate = ""
+
+        If fgTmp.Row < 1 Then
+            GoTo EndProc
+        End If
+        ' Only a batch chosen through the query has a Tag, so a hand-entered batch cannot be
+        ' deleted here.
+        mvProdID = cmdProdID.Tag
+        If mvProdID = "" Then
+            mvMsg = bmBase._T("請先用查詢選出要取消的批次", "")
+            DisplblMsg(lblMsg, mvMsg, 0)
+            GoTo EndProc
+        End If
+        mvMsg = bmBase._T("確定要刪除本批次資料", "") & ":" & mvProdID & "?"
+        If frmSure.ShowMsg(mvMsg, "", 1) = False Then
+            GoTo EndProc
+        End If
+
+        ' Only the lines are deleted; the ProdH header is left in place.
+        DelProdID(mvProdID)
+        '清除資料
+        ClearWorkData()
+EndProc:
+        On Error Resume Next
+        fgTmp.Focus()
+        Exit Sub
+ErrHandle:
+        ErrorProc("cmdReturn_Click")
+        GoTo EndProc
+        Resume Next
+    End Sub
+    Private Sub cmdClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClear.Click
+        Dim mvMsg As String, mvLocate As String
+        On Error GoTo ErrHandle
+        mvMsg = ""
+        mvLocate = ""
+
+        '清除本處理日期資料
+        ClearWorkData()
+
+EndProc:
+        On Error Resume Next
+        Exit Sub
+ErrHandle:
+        ErrorProc("cmdClear_Click")
+        GoTo EndProc
+        Resume Next
+    End Sub
+
+
+End Class
