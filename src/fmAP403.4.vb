@@ -322,7 +322,7 @@ ErrorHandler: 'ERROR HANDLER
                 ' Only a remark starting with &H is treated as a color. Other remarks leave the
                 ' button color unchanged.
                 If (Strings.Left(vBackColor, 2) = "&H") Then
-                    vButton.BackColor = TranlateColor(vBackColor, Color.Cyan, True)
+                    vButton.BackColor = TransLateColor(vBackColor, Color.Cyan, True)
                 End If
                 vRs.MoveNext()
             Loop
@@ -397,7 +397,7 @@ ErrorHandler: 'ERROR HANDLER
 			' record leave their button hidden.
 			vItemIdx = viItemNo - viPageFromItemNo
 			If (Mid(vsImgFile, 1, 2) = "&H") Then
-				mItemButtonList.Item(vItemIdx).BackColor = TranlateColor(vsImgFile, Color.AliceBlue, True)
+				mItemButtonList.Item(vItemIdx).BackColor = TransLateColor(vsImgFile, Color.AliceBlue, True)
 				mItemButtonList.Item(vItemIdx).FlatStyle = System.Windows.Forms.FlatStyle.Standard
 			End If
             mItemButtonList.Item(vItemIdx).Text = vRs("ItemName")
