@@ -5,4 +5,11 @@ Public Module TestDb
             Return Environment.GetEnvironmentVariable("AP403_TEST_CONN")
         End Get
     End Property
+
+    ''' <summary>Opens FitsDB.goFC (and gCnt) on the test database, as the start does, once.</summary>
+    Public Sub OpenDB()
+        If FitsDB.goFC IsNot Nothing Then Exit Sub
+        AP403.My.MySettings.Default("ConnectionString") = ConnectionString
+        FitsDB.OpenDB()
+    End Sub
 End Module
