@@ -94,9 +94,16 @@ Public Module bmBase
         IO.File.AppendAllText(gLOGFile, Format(Now, "yyyy/MM/dd HH:mm:ss") & " " & psText & vbCrLf)
     End Sub
 
-    ''' <summary>Records an action of program psAPID; for now it goes to the log file.</summary>
+    ''' <summary>Records an action of program psAPID in the AP-log table.</summary>
     Public Sub WriteAPLog(ByVal psAPID As String, ByVal psAPName As String, ByVal psText As String, ByVal pvX As Object)
-        WriteLog(psAPID & " " & psAPName & ": " & psText)
+        Dim loLog As New FitsData("APLOG")
+        loLog.Item("APID") = psAPID
+        loLog.Item("APName") = psAPName
+        loLog.Item("LogMsg") = psText
+        loLog.Item("UserID") = gUserID
+        loLog.Item("POSID") = gPOSID
+        loLog.Item("StoreID") = bmBK3.gStoreID
+        loLog.AddNew(FitsDB.goFC)
     End Sub
 
     Public Sub DisplblMsg(ByVal plblMsg As Label, ByVal psMsg As String, Optional ByVal piX As Integer = 0)

@@ -32,4 +32,13 @@ Public Class BaseTests
         Assert.Equal(Color.Lime.ToArgb(), bmBase.TransLateColor("&H00FF00&", Color.Cyan, True).ToArgb())
         Assert.Equal(Color.Cyan, bmBase.TransLateColor("Red", Color.Cyan))
     End Sub
+
+    <Fact>
+    Public Sub WriteAPLogRecordsARow()
+        TestDb.OpenDB()
+        bmBase.WriteAPLog("AP403", "生產資料輸入", "APLOG test row", Nothing)
+        Dim rs As FitsRS = FitsDB.goFC.Execute("SELECT APID, UserID, StoreID FROM APLOG WHERE LogMsg = 'APLOG test row'")
+        Assert.False(rs.EOF)
+        Assert.Equal("AP403|" & bmBase.gUserID & "|" & bmBK3.gStoreID, rs!APID & "|" & rs!UserID & "|" & rs!StoreID)
+    End Sub
 End Class

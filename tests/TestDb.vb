@@ -6,10 +6,11 @@ Public Module TestDb
         End Get
     End Property
 
-    ''' <summary>Opens FitsDB.goFC (and gCnt) on the test database, as the start does, once.</summary>
+    ''' <summary>Reads the settings and opens FitsDB.goFC (and gCnt) on the test database, as the start does, once.</summary>
     Public Sub OpenDB()
         If FitsDB.goFC IsNot Nothing Then Exit Sub
         AP403.My.MySettings.Default("ConnectionString") = ConnectionString
+        bmBase.LoadSettings()
         FitsDB.OpenDB()
     End Sub
 End Module
