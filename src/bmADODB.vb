@@ -16,4 +16,14 @@ Public Module bmADODB
         If pCnt Is Nothing Then pCnt = goFC
         Return pCnt.GetParamValue(psName, psValue)
     End Function
+
+    ''' <summary>Fills the grid below its fixed rows with the query's rows, one row a record.</summary>
+    Public Sub FGLoad(ByVal pGrid As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic, ByVal psSQL As String)
+        Dim lRs As FitsRS = goFC.Execute(psSQL)
+        pGrid.Rows = pGrid.FixedRows
+        Do While Not lRs.EOF
+            pGrid.AddItem(lRs.WriteToLine(False, vbTab))
+            lRs.MoveNext()
+        Loop
+    End Sub
 End Module

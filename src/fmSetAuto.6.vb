@@ -3,6 +3,20 @@ Imports C1.Win.C1FlexGrid
 Partial Public Class fmSetAuto
     Inherits System.Windows.Forms.Form
 
+    ' Columns of fgItemSetLevel, as FGLoad's query in ShowForm fills them (the type mark "G"/"T" goes in 3).
+    Private Enum ColItemSetLevel
+        PItemGp = 0
+        Type = 1
+        ItemMaxQty = 2
+        ItemQty = 3
+    End Enum
+
+    ' Columns of fgS2Item, as AddFixedItem and WriteItemFG write them.
+    Private Enum ColS2Item
+        ItemQty = 7
+        ItemGpNo = 9
+    End Enum
+
     ''*********************************************************
     Private Function MaxItemCheck(ByVal pvQty As Integer, ByRef pbNextPage As Boolean) As Boolean
         On Error GoTo ErrorHandler
