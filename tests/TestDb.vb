@@ -5,4 +5,12 @@ Public Module TestDb
             Return Environment.GetEnvironmentVariable("AP403_TEST_CONN")
         End Get
     End Property
+
+    ''' <summary>Reads the settings and opens FitsDB.goFC (and gCnt) on the test database, as the start does, once.</summary>
+    Public Sub OpenDB()
+        If FitsDB.goFC IsNot Nothing Then Exit Sub
+        AP403.My.MySettings.Default("ConnectionString") = ConnectionString
+        bmBase.LoadSettings()
+        FitsDB.OpenDB()
+    End Sub
 End Module
