@@ -98,7 +98,7 @@ ErrHand:
                 msOutStore = ""
         End Select
         ' DispMENUTYPE runs only after a complete selection.
-        DispMENUTYPE()
+        DispMENUTYPE("")
         GetProdType = True
 ' The button caption is set here on every path, so it always matches msProdType. A transfer also
 ' shows its store in brackets on a second line. An empty type falls back to the prompt text.
