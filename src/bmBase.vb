@@ -81,7 +81,7 @@ Public Module bmBase
     ''' <summary>Logs the current error to gERRFile and tells the user.</summary>
     Public Sub ErrorProc(ByVal psWhere As String)
         ErrorSave(psWhere, "")
-        MsgBox(psWhere & ": " & Err.Description, MsgBoxStyle.Exclamation)
+        frmMsg.ShowMsg(psWhere & ": " & Err.Description)
     End Sub
 
     ''' <summary>Logs the current error to gERRFile only.</summary>

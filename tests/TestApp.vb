@@ -1,0 +1,27 @@
+' Test helper: fresh table contents for a test, and the main window started as the program starts it.
+Public Module TestApp
+    ''' <summary>Empties the program's tables, then runs the given SQL (the test's own rows).</summary>
+    Public Sub Reset(ByVal ParamArray psSQL() As String)
+        TestDb.OpenDB()
+        FitsDB.goFC.Execute("TRUNCATE MENUTYPE, MENUITEM, MENUNOTE, PRODH, PRODI, ORDERI, xxCODE, xxPARAM, xxNO")
+        For Each s In psSQL
+            FitsDB.goFC.Execute(s)
+        Next
+    End Sub
+
+    ''' <summary>Reads the settings as the start does, then makes and shows fmAP403.</summary>
+    Public Function StartMain(Optional ByVal psCustApp As String = "") As fmAP403
+        TestDb.OpenDB()
+        bmBase.LoadSettings()
+        bmBase.gvCustApp = psCustApp
+        Dim f As New fmAP403
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>The visible buttons' captions on a panel, in tab order.</summary>
+    Public Function Captions(ByVal pPanel As Control) As String()
+        Return pPanel.Controls.OfType(Of Button)().Where(Function(b) b.Visible).OrderBy(Function(b) b.TabIndex).Select(Function(b) b.Text).ToArray()
+    End Function
+End Module
