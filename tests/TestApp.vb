@@ -24,4 +24,24 @@ Public Module TestApp
     Public Function Captions(ByVal pPanel As Control) As String()
         Return pPanel.Controls.OfType(Of Button)().Where(Function(b) b.Visible).OrderBy(Function(b) b.TabIndex).Select(Function(b) b.Text).ToArray()
     End Function
+
+    ''' <summary>The spool folder that tests/run gives the printer stand-ins (AP403_SPOOL).</summary>
+    Public ReadOnly Property SpoolDir As String
+        Get
+            Return Environment.GetEnvironmentVariable("AP403_SPOOL")
+        End Get
+    End Property
+
+    ''' <summary>Empties the spool folder before a job prints.</summary>
+    Public Sub ClearSpool()
+        IO.Directory.CreateDirectory(SpoolDir)
+        For Each f In IO.Directory.GetFiles(SpoolDir)
+            IO.File.Delete(f)
+        Next
+    End Sub
+
+    ''' <summary>The text of each spooled document, oldest first.</summary>
+    Public Function Spooled() As String()
+        Return IO.Directory.GetFiles(SpoolDir, "*.txt").OrderBy(Function(f) f).Select(Function(f) IO.File.ReadAllText(f)).ToArray()
+    End Function
 End Module
