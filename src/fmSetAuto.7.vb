@@ -55,7 +55,7 @@ ErrProc:
         Resume Next
     End Sub
 
-    Private Sub cmdOK_Click(sender As Object, e As EventArgs)
+    Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
         On Error GoTo ErrProc
         Dim sMsg As String = ""
         Dim i As Integer
@@ -112,7 +112,7 @@ ErrProc:
 
         '   取消回傳值
         mbCancel = False
-        Me.Hide()
+        Me.DialogResult = Windows.Forms.DialogResult.OK   ' not Hide(): under Mono that leaves the owner disabled
 
 
 ExitProc:
@@ -125,11 +125,11 @@ ErrProc:
         Resume Next
     End Sub
 
-    Private Sub cmdCancel_Click(sender As Object, e As EventArgs)
+    Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         On Error GoTo ErrProc
 
         '   取消回傳值
-        Me.Hide()
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
 
 ExitProc:
         On Error Resume Next
@@ -141,7 +141,7 @@ ErrProc:
         Resume Next
     End Sub
 
-    Private Sub cmdPrev_Click(sender As Object, e As EventArgs)
+    Private Sub cmdPrev_Click(sender As Object, e As EventArgs) Handles cmdPrev.Click
         On Error GoTo ErrProc
 
         '   檢查是否已在第一層
@@ -167,7 +167,7 @@ ErrProc:
         Resume Next
     End Sub
 
-    Private Sub cmdNext_Click(sender As Object, e As EventArgs)
+    Private Sub cmdNext_Click(sender As Object, e As EventArgs) Handles cmdNext.Click
         On Error GoTo ErrProc
 
         Dim sMsg As String = ""
@@ -217,7 +217,7 @@ ErrProc:
         Resume Next
     End Sub
 
-    Private Sub cmdItem01_Click(sender As Object, e As EventArgs)
+    Private Sub cmdItem01_Click(sender As Object, e As EventArgs) Handles cmdItem01.Click, cmdItem02.Click, cmdItem03.Click, cmdItem04.Click, cmdItem05.Click, cmdItem06.Click, cmdItem07.Click, cmdItem08.Click, cmdItem09.Click, cmdItem10.Click, cmdItem11.Click, cmdItem12.Click, cmdItem13.Click, cmdItem14.Click, cmdItem15.Click, cmdItem16.Click, cmdItem17.Click, cmdItem18.Click, cmdItem19.Click, cmdItem20.Click, cmdItem21.Click, cmdItem22.Click, cmdItem23.Click, cmdItem24.Click, cmdItem25.Click, cmdItem26.Click, cmdItem27.Click, cmdItem28.Click, cmdItem29.Click, cmdItem30.Click
         Dim bCheckMaxItem As Boolean
 
         '   定義臨時變數
@@ -389,7 +389,7 @@ ErrProc:
         Resume Next
     End Sub
 
-    Private Sub txtQty01_Click(sender As Object, e As EventArgs)
+    Private Sub txtQty01_Click(sender As Object, e As EventArgs) Handles txtQty01.Click, txtQty02.Click, txtQty03.Click, txtQty04.Click, txtQty05.Click, txtQty06.Click, txtQty07.Click, txtQty08.Click, txtQty09.Click, txtQty10.Click, txtQty11.Click, txtQty12.Click, txtQty13.Click, txtQty14.Click, txtQty15.Click, txtQty16.Click, txtQty17.Click, txtQty18.Click, txtQty19.Click, txtQty20.Click, txtQty21.Click, txtQty22.Click, txtQty23.Click, txtQty24.Click, txtQty25.Click, txtQty26.Click, txtQty27.Click, txtQty28.Click, txtQty29.Click, txtQty30.Click
         On Error GoTo ErrProc
 
         Dim obj As TextBox = TryCast(sender, TextBox)
@@ -461,7 +461,7 @@ ErrProc:
         Resume Next
     End Sub
 
-    Private Sub cmdPageUP_Click(sender As Object, e As EventArgs)
+    Private Sub cmdPageUP_Click(sender As Object, e As EventArgs) Handles cmdPageUP.Click
         On Error GoTo ErrProc
 
         Call DisplayItem(False, "UP")
@@ -476,7 +476,7 @@ ErrProc:
         Resume Next
     End Sub
 
-    Private Sub cmdPageDown_Click(sender As Object, e As EventArgs)
+    Private Sub cmdPageDown_Click(sender As Object, e As EventArgs) Handles cmdPageDown.Click
         On Error GoTo ErrProc
 
         Call DisplayItem(False, "DOWN")
@@ -491,7 +491,7 @@ ErrProc:
         Resume Next
     End Sub
 
-    Private Sub cmdQtyMinus1_Click(sender As Object, e As EventArgs)
+    Private Sub cmdQtyMinus1_Click(sender As Object, e As EventArgs) Handles cmdQtyMinus1.Click
         On Error GoTo ErrProc
 
         '   定義內部變數
@@ -534,7 +534,7 @@ ErrProc:
         Resume Next
     End Sub
 
-    Private Sub cmdQtyAdd1_Click(sender As Object, e As EventArgs)
+    Private Sub cmdQtyAdd1_Click(sender As Object, e As EventArgs) Handles cmdQtyAdd1.Click
         On Error GoTo ErrProc
 
         '   定義內部變數
@@ -576,7 +576,7 @@ ErrProc:
         Resume Next
     End Sub
 
-    Private Sub cmdQty_Click(sender As Object, e As EventArgs)
+    Private Sub cmdQty_Click(sender As Object, e As EventArgs) Handles cmdQty.Click
         On Error GoTo ErrProc
 
         '   定義內部變數
@@ -624,7 +624,7 @@ ErrProc:
 
     End Sub
 
-    Private Sub txtQty01_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub txtQty01_DoubleClick(sender As Object, e As EventArgs) Handles txtQty01.DoubleClick, txtQty02.DoubleClick, txtQty03.DoubleClick, txtQty04.DoubleClick, txtQty05.DoubleClick, txtQty06.DoubleClick, txtQty07.DoubleClick, txtQty08.DoubleClick, txtQty09.DoubleClick, txtQty10.DoubleClick, txtQty11.DoubleClick, txtQty12.DoubleClick, txtQty13.DoubleClick, txtQty14.DoubleClick, txtQty15.DoubleClick, txtQty16.DoubleClick, txtQty17.DoubleClick, txtQty18.DoubleClick, txtQty19.DoubleClick, txtQty20.DoubleClick, txtQty21.DoubleClick, txtQty22.DoubleClick, txtQty23.DoubleClick, txtQty24.DoubleClick, txtQty25.DoubleClick, txtQty26.DoubleClick, txtQty27.DoubleClick, txtQty28.DoubleClick, txtQty29.DoubleClick, txtQty30.DoubleClick
         On Error GoTo ErrProc
 
         '   定義臨時變數

@@ -746,7 +746,7 @@ ErrorHandler:
         ' This is the only place that clears mbCancel, so only this path makes ShowForm return
         ' True.
         mbCancel = False
-        Me.Hide()
+        Me.DialogResult = Windows.Forms.DialogResult.OK   ' not Hide(): under Mono that leaves the owner disabled
 
 needExit:
         Exit Sub
@@ -792,7 +792,7 @@ ErrorHandler:
         ' mbCancel is still True from ShowForm, so the call returns False. The Qty column in
         ' fgS2Item is not reset here.
         TotalCount = 0
-        Me.Hide()
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
 needExit:
         Exit Sub
 

@@ -44,4 +44,13 @@ Public Module TestApp
     Public Function Spooled() As String()
         Return IO.Directory.GetFiles(SpoolDir, "*.txt").OrderBy(Function(f) f).Select(Function(f) IO.File.ReadAllText(f)).ToArray()
     End Function
+
+    ''' <summary>
+    ''' Like DialogAnswer.Answer, but the steps run from the dialog's message loop, not inside the
+    ''' answering timer's tick (under Mono the timer does not tick in a loop started from its own
+    ''' tick), so a dialog the steps open is answered by the next armed answer.
+    ''' </summary>
+    Public Sub Drive(Of T As Form)(ByVal pSteps As Action(Of T))
+        DialogAnswer.Answer(Of T)(Sub(d) d.BeginInvoke(New MethodInvoker(Sub() pSteps(d))))
+    End Sub
 End Module
