@@ -134,7 +134,7 @@ Partial Public Class fmAP403
         ' Only the models listed below pass this check. Any other value, including the empty
         ' default from GetSetting, shows the "model not set" message and stops.
         Select Case Vntfile
-            Case "TDP_35", "TDP_35B", "TDP_35C", "TDP_F40"
+            Case "TDP_35", "TDP_35B", "TDP_35C", "TDP_F40", "FITSTSCPRN"
             Case Else
                 Msg = _T("生產標籤印表機型未設定", "")
                 DisplblMsg(lblMsg, Msg, 0)
