@@ -69,6 +69,7 @@ Public Class fmProdLabel
 
         CCenterForm(Me)
 
+        mbOK = False
         ShowDialog()
 
         ' mbOK stays False when the dialog is closed by Cancel or the close box.

@@ -114,6 +114,21 @@ Public Class LabelTests
         End Try
     End Sub
 
+    ' After a label is printed, closing the dialog with its close box prints nothing.
+    <Fact>
+    Public Sub CloseBoxAfterAPrintPrintsNothing()
+        Dim f = StartWithItem("TDP_35C", "吐司")
+        Try
+            DialogAnswer.Answer(Of fmProdLabel)(Sub(d) d.BeginInvoke(Sub() d.cmdPrint.PerformClick()))
+            DialogAnswer.Answer(Of fmProdLabel)(Sub(d) d.BeginInvoke(Sub() d.Close()))
+            f.cmdPrintLabel.PerformClick()
+            f.cmdPrintLabel.PerformClick()
+            Assert.Single(TestApp.Spooled())
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
     ' Two in the list's quantity: two labels, one a page.
     <Fact>
     Public Sub TdpF40PrintsWeightAndPricePerKilo()
