@@ -360,6 +360,52 @@ ErrHandle:
         Resume Next
     End Sub
     ''' <summary>
+    ''' Picks an order from ORDERI, as cmdQuery picks a batch, and adds its lines to the list at
+    ''' price type 1, with the order line's remark as the note.
+    ''' </summary>
+    Private Sub cmdImportPO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdImportPO.Click
+        Dim mvRs As FitsRS
+        Dim mvOrderPID, mvOrderTime As Object
+        Dim mvCmd As Npgsql.NpgsqlCommand
+        Dim mvItem As OrderItem
+        On Error GoTo ErrHandle
+
+        ' An order's lines can carry different times, so each order is listed once, with its first.
+        vSQL = "Select OrderPID, Min(OrderTime) From ORDERI Group By OrderPID Order By OrderPID"
+        mvRs = goFC.Execute(vSQL, 0)
+        If mvRs.EOF Then GoTo EndProc
+        If frmCombo.PickRST(mvRs, mvOrderPID, mvOrderTime, bmBase._T("訂單編號", ""), bmBase._T("時間", "")) = False Then
+            GoTo EndProc
+        End If
+        mvCmd = New Npgsql.NpgsqlCommand("Select * From ORDERI Where OrderPID = @OrderPID Order By ListNo, RNo")
+        mvCmd.Parameters.AddWithValue("OrderPID", CStr(mvOrderPID))
+        mvRs = goFC.ExecuteCmd(mvCmd)
+        While mvRs.EOF = False
+            mvItem = New OrderItem
+            mvItem.TypeNo = mvRs!TypeNo
+            mvItem.ItemName = mvRs!ItemName
+            mvItem.ItemType = mvRs!ItemType
+            mvItem.PriceCap = mvRs!PriceCap
+            mvItem.PriceType = "1"
+            mvItem.Price = mvRs!Price
+            mvItem.Qty = mvRs!Qty
+            ' CmdOK saves a line only when Price * Qty equals Amt.
+            mvItem.Amt = mvItem.Price * mvItem.Qty
+            mvItem.ItemNote = mvRs!Remark
+            AddFgTmp(mvItem)
+            fgTmp.Row = fgTmp.Rows - 1
+            mvRs.MoveNext()
+        End While
+EndProc:
+        On Error Resume Next
+        CalcTotal()
+        Exit Sub
+ErrHandle:
+        ErrorProc("cmdImportPO_Click")
+        GoTo EndProc
+        Resume Next
+    End Sub
+    ''' <summary>
     ''' Returns True unless an error is raised; deleting no rows still counts as success.
     ''' </summary>
     Private Function DelProdID(ByVal pvProdID As Object) As Boolean
