@@ -3,7 +3,7 @@ Option Explicit On
 Partial Public Class fmAP403
 	Inherits System.Windows.Forms.Form
 	
-	Private Sub cmdItemPack_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdItemPack.Click
+	Private Sub cmdItemPack_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdItemPack.Click, cmdItemUnPack.Click
 		Dim OldRow As Object
 		Dim j As Integer
 		Dim iR As String
@@ -24,14 +24,16 @@ Partial Public Class fmAP403
 			nAmt = fgTmp.Item(fgTmp.Row, 7) '套數
 			nBase = ValFS(CStr(fgTmp.Item(fgTmp.Row, 3))) '數量
 			CF = fgTmp.Item(fgTmp.Row, 2) '處理記號
+			' 分解 (cmdItemUnPack) mirrors 組合: the line goes out (3) and its components come in (2).
+			PackMark = IIf(eventSender Is cmdItemUnPack, _T("分解", ""), _T("組合", ""))
             Select Case CF
-                ' A line already marked as packed is refused, so its components are never inserted
-                ' a second time.
-                Case _T("組合", "")
-                    Msg = _T("本品項已組合", "")
+                ' A line already marked as packed (or unpacked) is refused, so its components are
+                ' never inserted a second time.
+                Case PackMark
+                    Msg = _T("本品項已", "") & PackMark
                     frmMsg.ShowMsg(Msg, "", False)
                     GoTo ExitSub
-                Case _T("分解", "")
+                Case _T("組合", ""), _T("分解", "")
                     AdjustS2Qty(0)
             End Select
             vSQL = "Select * From menuitem "
@@ -45,8 +47,7 @@ Partial Public Class fmAP403
 				Call frmMsg.ShowMsg(Msg, "", False)
 				GoTo ExitSub
 			End If
-			PackMark = _T("組合", "")
-			fgTmp.Item(fgTmp.Row, 6) = "2"
+			fgTmp.Item(fgTmp.Row, 6) = IIf(PackMark = _T("組合", ""), "2", "3")
 			fgTmp.Item(fgTmp.Row, 2) = PackMark
 			' On the last row, components are appended at the end. Otherwise they go directly
 			' below the bundle, and nRow advances so that setup order is kept.
@@ -63,7 +64,7 @@ Partial Public Class fmAP403
 				KPtype = RS.Item("KPtype") & ""
 				OpenCode = RS.Item("OpenCode") & ""
 				ItemCode = RS.Item("ItemCode") & ""
-				AddSType = "3"
+				AddSType = IIf(PackMark = _T("組合", ""), "3", "2")
 				CF = PackMark
 				KPtype = UCase(KPtype)
                 If LeftFS(KPtype, 1) = "-" Then KPtype = Mid(KPtype, 2)
@@ -149,93 +150,4 @@ ERR1:
 		Resume Next
 	End Sub
 
-	' The mirror of cmdItemPack: the line goes out (3) and its component lines come in (2), all
-	' marked 分解, so SetItemPrice refuses them and AdjustS2Qty follows the line.
-	Private Sub cmdItemUnPack_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdItemUnPack.Click
-		Dim OldRow As Object
-		Dim j As Integer
-		Dim RS As FitsRS
-		Dim Msg As String
-
-		On Error GoTo ERR1
-		If fgTmp.Row >= 1 Then
-			OldRow = fgTmp.Row
-			Dim ItemType, Price, PackMark, KPtype, RowText As Object
-			Dim nBase, nQty, nRow As Object
-			nBase = ValFS(CStr(fgTmp.Item(fgTmp.Row, 3))) '數量
-			Select Case fgTmp.Item(fgTmp.Row, 2)
-				Case _T("分解", "")
-					Msg = _T("本品項已分解", "")
-					frmMsg.ShowMsg(Msg, "", False)
-					GoTo ExitSub
-				Case _T("組合", "")
-					AdjustS2Qty(0)
-			End Select
-			Dim vCmd As New Npgsql.NpgsqlCommand("Select * From menuitem Where TypeNo > 9999 and remark = @Remark Order By TypeNo, ItemNo")
-			vCmd.Parameters.AddWithValue("Remark", CStr(fgTmp.Item(fgTmp.Row, 1)))
-			RS = goFC.ExecuteCmd(vCmd)
-			If RS.EOF Then
-				Msg = _T("沒有找到組合品項設定!", "")
-				Call frmMsg.ShowMsg(Msg, "", False)
-				GoTo ExitSub
-			End If
-			PackMark = _T("分解", "")
-			fgTmp.Item(fgTmp.Row, 6) = "3"
-			fgTmp.Item(fgTmp.Row, 2) = PackMark
-			If OldRow = fgTmp.Rows - 1 Then
-				nRow = -1
-			Else
-				nRow = OldRow + 1
-			End If
-			Do While Not RS.EOF
-				ItemType = RS.Item("ItemType") & ""
-				Price = ValFS(RS.Item("Price1") & "")
-				KPtype = UCase(RS.Item("KPtype") & "")
-				If LeftFS(KPtype, 1) = "-" Then KPtype = Mid(KPtype, 2)
-				Select Case ItemType
-					Case "Q1", "Q2", "Q3", "Q4", "Q5", "Q6", "Q7", "Q8", "Q9"
-						nQty = nBase * ValFS(RightFS(ItemType, 1))
-					Case "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", _
-						"20", "21", "22", "23", "24", "25", "26", "27", "28", "29", _
-						"30", "31", "32", "33", "34", "35", "36", "37", "38", "39", _
-						"40", "41", "42", "43", "44", "45", "46", "47", "48", "49", "50"
-						nQty = nBase * ValFS(ItemType)
-					Case "QA" : nQty = nBase * FGTMP_ItemNote
-					Case "QB" : nQty = nBase * FGTMP_DelMark
-					Case "QC" : nQty = nBase * FGTMP_Remark
-					Case "QD" : nQty = nBase * FGTMP_AvailQty
-					Case "QE" : nQty = nBase * Fgtmp_ItemCode
-					Case "QF" : nQty = nBase * Fgtmp_CtrlFlag
-					Case Else
-						nQty = nBase
-				End Select
-				RowText = CStr(fgTmp.Rows) & vbTab & RS.Item("ItemName") & vbTab & PackMark & vbTab & nQty & vbTab & Price * nQty & vbTab & Price & vbTab & "2"
-				RowText = RowText & vbTab & ItemType & vbTab & RS.Item("TypeNo") & vbTab & KPtype & vbTab & "" & vbTab & "" & vbTab & RS.Item("ItemCode")
-				If nRow < 0 Then
-					fgTmp.AddItem(RowText)
-					j = fgTmp.Rows - 1
-				Else
-					fgTmp.AddItem(RowText, CInt(nRow))
-					j = nRow
-					nRow = nRow + 1
-				End If
-				fgTmp.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, j, 1) = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
-				fgTmp.RowHidden(j) = True
-				fgTmp.RowData(j) = nQty \ nBase
-				RS.MoveNext()
-			Loop
-			For j = 1 To fgTmp.Rows - 1
-				fgTmp.Item(j, 0) = j
-			Next
-		End If
-
-ExitSub:
-		On Error Resume Next
-		fgTmp.Row = CInt(OldRow)
-		Exit Sub
-ERR1:
-		ErrorProc("cmdItemUnPack_Click")
-		Resume ExitSub
-		Resume Next
-	End Sub
 End Class
