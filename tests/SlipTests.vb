@@ -1,5 +1,4 @@
 ' The three slips (出入庫單, 轉出單, 生產單): built on frmVSPBlank.vsp, read back from the spool.
-Imports System.Text.RegularExpressions
 
 Public Class SlipTests
     ' Two lines keyed with the item buttons, the second marked 轉出 to store S02 (板橋店), and a
