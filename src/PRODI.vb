@@ -92,11 +92,11 @@ Public Class PRODI
             Me.Item("Price") = Value
         End Set
     End Property
-    Public Property Qty() As Integer
+    Public Property Qty() As Decimal
         Get
             Return Val(Item("Qty"))
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As Decimal)
             Me.Item("Qty") = Value
         End Set
     End Property

@@ -61,7 +61,7 @@ CREATE TABLE PRODI (
     PriceCap   varchar DEFAULT '',
     PriceType  varchar DEFAULT '',
     Price      numeric DEFAULT 0,
-    Qty        integer DEFAULT 0,
+    Qty        numeric DEFAULT 0,
     Amt        numeric DEFAULT 0,
     Remark     varchar DEFAULT ''
 );

@@ -89,6 +89,25 @@ Public Class BatchTests
         End Try
     End Sub
 
+    ' A quantity keyed on the pad with a point saves as keyed, price times quantity its amount.
+    <Fact>
+    Public Sub OKSavesAQuantityKeyedWithAPoint()
+        TestApp.Reset(Menu, Items)
+        Dim f = TestApp.StartMain()
+        Try
+            Item(f, "吐司")
+            DialogAnswer.Answer(Of frmNumKey)(Sub(k)
+                                                  k.cmd1.PerformClick() : k.cmdDot.PerformClick() : k.cmd5.PerformClick()
+                                                  k.cmdOK.PerformClick()
+                                              End Sub)
+            f.cmdQty.PerformClick()
+            f.CmdOK.PerformClick()
+            Assert.Equal({"吐司|1.5|52.5"}, Q("SELECT ItemName, Qty, Amt FROM PRODI"))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub QueryLoadsBatchAndOKRewritesItAfterConfirm()
         TestApp.Reset(Menu, Items, Batch("01"))
