@@ -3,7 +3,7 @@ Option Explicit On
 Partial Public Class fmAP403
 	Inherits System.Windows.Forms.Form
 	
-	Private Sub cmdItemPack_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdItemPack.Click
+	Private Sub cmdItemPack_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdItemPack.Click, cmdItemUnPack.Click
 		Dim OldRow As Object
 		Dim j As Integer
 		Dim iR As String
@@ -24,14 +24,16 @@ Partial Public Class fmAP403
 			nAmt = fgTmp.Item(fgTmp.Row, 7) '套數
 			nBase = ValFS(CStr(fgTmp.Item(fgTmp.Row, 3))) '數量
 			CF = fgTmp.Item(fgTmp.Row, 2) '處理記號
+			' 分解 (cmdItemUnPack) mirrors 組合: the line goes out (3) and its components come in (2).
+			PackMark = IIf(eventSender Is cmdItemUnPack, _T("分解", ""), _T("組合", ""))
             Select Case CF
-                ' A line already marked as packed is refused, so its components are never inserted
-                ' a second time.
-                Case _T("組合", "")
-                    Msg = _T("本品項已組合", "")
+                ' A line already marked as packed (or unpacked) is refused, so its components are
+                ' never inserted a second time.
+                Case PackMark
+                    Msg = _T("本品項已", "") & PackMark
                     frmMsg.ShowMsg(Msg, "", False)
                     GoTo ExitSub
-                Case _T("分解", "")
+                Case _T("組合", ""), _T("分解", "")
                     AdjustS2Qty(0)
             End Select
             vSQL = "Select * From menuitem "
@@ -45,8 +47,7 @@ Partial Public Class fmAP403
 				Call frmMsg.ShowMsg(Msg, "", False)
 				GoTo ExitSub
 			End If
-			PackMark = _T("組合", "")
-			fgTmp.Item(fgTmp.Row, 6) = "2"
+			fgTmp.Item(fgTmp.Row, 6) = IIf(PackMark = _T("組合", ""), "2", "3")
 			fgTmp.Item(fgTmp.Row, 2) = PackMark
 			' On the last row, components are appended at the end. Otherwise they go directly
 			' below the bundle, and nRow advances so that setup order is kept.
@@ -63,7 +64,7 @@ Partial Public Class fmAP403
 				KPtype = RS.Item("KPtype") & ""
 				OpenCode = RS.Item("OpenCode") & ""
 				ItemCode = RS.Item("ItemCode") & ""
-				AddSType = "3"
+				AddSType = IIf(PackMark = _T("組合", ""), "3", "2")
 				CF = PackMark
 				KPtype = UCase(KPtype)
                 If LeftFS(KPtype, 1) = "-" Then KPtype = Mid(KPtype, 2)
@@ -148,4 +149,5 @@ ERR1:
 		Resume ExitSub
 		Resume Next
 	End Sub
+
 End Class
