@@ -112,7 +112,7 @@ ErrProc:
 
         '   取消回傳值
         mbCancel = False
-        Me.DialogResult = Windows.Forms.DialogResult.OK   ' not Hide(): under Mono that leaves the owner disabled
+        Me.Hide()
 
 
 ExitProc:
@@ -129,7 +129,7 @@ ErrProc:
         On Error GoTo ErrProc
 
         '   取消回傳值
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.Hide()
 
 ExitProc:
         On Error Resume Next

@@ -746,7 +746,7 @@ ErrorHandler:
         ' This is the only place that clears mbCancel, so only this path makes ShowForm return
         ' True.
         mbCancel = False
-        Me.DialogResult = Windows.Forms.DialogResult.OK   ' not Hide(): under Mono that leaves the owner disabled
+        Me.DialogResult = Windows.Forms.DialogResult.OK   ' not Hide(): under Mono that leaves fmSetAuto, the modal form under it, disabled
 
 needExit:
         Exit Sub
