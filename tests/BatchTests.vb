@@ -22,10 +22,6 @@ Public Class BatchTests
         Return l.ToArray()
     End Function
 
-    Private Shared Sub Item(ByVal f As fmAP403, ByVal name As String)
-        f.pnlMenuItem.Controls.OfType(Of Button)().First(Function(b) b.Visible AndAlso b.Text = name).PerformClick()
-    End Sub
-
     ' Answers the next frmCombo with the row showing text (Nothing: Cancel).
     Private Shared Sub Pick(ByVal text As String)
         DialogAnswer.Answer(Of frmCombo)(Sub(c)
@@ -59,11 +55,11 @@ Public Class BatchTests
         TestApp.Reset(Menu, Items, "DELETE FROM APLOG")
         Dim f = TestApp.StartMain()
         Try
-            Item(f, "吐司") : Item(f, "菠蘿")
+            TestApp.Press(f.pnlMenuItem, "吐司") : TestApp.Press(f.pnlMenuItem, "菠蘿")
             f.fgTmp(2, 3) = 0
             f.CmdOK.PerformClick()
             Assert.Equal(1, f.fgTmp.Rows)
-            Item(f, "菠蘿")
+            TestApp.Press(f.pnlMenuItem, "菠蘿")
             f.CmdOK.PerformClick()
             Assert.Equal({msToday & "01|admin|01|S01", msToday & "02|admin|01|S01"}, Q("SELECT ProdID, UserID, POSID, StoreID FROM PRODH ORDER BY ProdID"))
             Assert.Equal({msToday & "01|1|吐司|35|1|35", msToday & "02|1|菠蘿|25|1|25"}, Q("SELECT ProdID, ListNo, ItemName, Price, Qty, Amt FROM PRODI ORDER BY ProdID"))
@@ -78,7 +74,7 @@ Public Class BatchTests
         TestApp.Reset(Menu, Items)
         Dim f = TestApp.StartMain()
         Try
-            Item(f, "吐司")
+            TestApp.Press(f.pnlMenuItem, "吐司")
             f.fgTmp(1, 4) = 34
             f.CmdOK.PerformClick()
             Assert.Equal("生產批次:" & msToday & "01/金額錯誤-品項:吐司", f.lblMsg.Text)
@@ -95,7 +91,7 @@ Public Class BatchTests
         TestApp.Reset(Menu, Items)
         Dim f = TestApp.StartMain()
         Try
-            Item(f, "吐司")
+            TestApp.Press(f.pnlMenuItem, "吐司")
             DialogAnswer.Answer(Of frmNumKey)(Sub(k)
                                                   k.cmd1.PerformClick() : k.cmdDot.PerformClick() : k.cmd5.PerformClick()
                                                   k.cmdOK.PerformClick()
@@ -116,7 +112,7 @@ Public Class BatchTests
             Pick(msToday & "01")
             f.cmdQuery.PerformClick()
             Assert.Equal({"吐司|1|35", "菠蘿|2|50"}, Enumerable.Range(1, f.fgTmp.Rows - 1).Select(Function(r) f.fgTmp(r, 1) & "|" & f.fgTmp(r, 3) & "|" & f.fgTmp(r, 4)))
-            Item(f, "吐司")
+            TestApp.Press(f.pnlMenuItem, "吐司")
             Sure(True)
             f.CmdOK.PerformClick()
             Assert.Equal({"1|吐司|1", "2|菠蘿|2", "3|吐司|1"}, Q("SELECT ListNo, ItemName, Qty FROM PRODI WHERE ProdID = '" & msToday & "01' ORDER BY ListNo"))
@@ -132,14 +128,14 @@ Public Class BatchTests
         TestApp.Reset(Menu, Items)
         Dim f = TestApp.StartMain()
         Try
-            Item(f, "吐司")
+            TestApp.Press(f.pnlMenuItem, "吐司")
             DialogAnswer.Answer(Of frmDate)(Sub(d)
                                                 d.mcDate.SetDate(#1/5/2025#)
                                                 d.cmdOK.PerformClick()
                                             End Sub)
             f.cmdProdID.PerformClick()
             Assert.Equal(1, f.fgTmp.Rows)
-            Item(f, "菠蘿")
+            TestApp.Press(f.pnlMenuItem, "菠蘿")
             f.CmdOK.PerformClick()
             Assert.Equal({"2025/01/05|P250105-01|菠蘿"}, Q("SELECT i.OPDate, i.ProdID, ItemName FROM PRODI i JOIN PRODH h ON h.ProdID = i.ProdID AND h.OPDate = i.OPDate"))
         Finally
@@ -172,7 +168,7 @@ Public Class BatchTests
         Try
             f.CmdOK.PerformClick()
             Assert.Equal("沒有菜式資料?", f.lblMsg.Text)
-            Item(f, "吐司")
+            TestApp.Press(f.pnlMenuItem, "吐司")
             f.cmdReturn.PerformClick()
             Assert.Equal("請先用查詢選出要取消的批次", f.lblMsg.Text)
             f.cmdClear.PerformClick()
@@ -191,7 +187,7 @@ Public Class BatchTests
         Try
             Assert.Equal("生產", f.cmdProdType.Text)
             Assert.Equal({"生產區"}, TestApp.Captions(f.pnlMenuType))
-            Item(f, "麵團")
+            TestApp.Press(f.pnlMenuItem, "麵團")
             f.CmdOK.PerformClick()
             Assert.Equal({"麵團|生產|1|"}, Q("SELECT ItemName, PriceCap, PriceType, Remark FROM PRODI"))
             Assert.Equal("輸入類型", f.cmdProdType.Text)
@@ -206,7 +202,7 @@ Public Class BatchTests
         Pick("生產")
         Dim f = TestApp.StartMain("MILK")
         Try
-            Item(f, "麵團")
+            TestApp.Press(f.pnlMenuItem, "麵團")
             Sure(True)
             f.cmdProdType.PerformClick()
             Assert.Equal(1, f.fgTmp.Rows)
@@ -215,7 +211,7 @@ Public Class BatchTests
             f.cmdProdType.PerformClick()
             Assert.Equal("轉出" & vbLf & "(板橋店)", f.cmdProdType.Text)
             Assert.Equal({"麵包"}, TestApp.Captions(f.pnlMenuType))
-            Item(f, "吐司")
+            TestApp.Press(f.pnlMenuItem, "吐司")
             f.CmdOK.PerformClick()
             Assert.Equal({"吐司|轉出|3|板橋店"}, Q("SELECT ItemName, PriceCap, PriceType, Remark FROM PRODI"))
         Finally

@@ -9,7 +9,7 @@ Public Class LabelTests
         TestApp.Reset({"INSERT INTO MENUTYPE (TypeNo, TypeName) VALUES (1, '麵包')", ITEMS}.Concat(psSQL).ToArray())
         TestApp.ClearSpool()
         Dim f = TestApp.StartMain()
-        f.pnlMenuItem.Controls.OfType(Of Button)().First(Function(b) b.Text = psItem).PerformClick()
+        TestApp.Press(f.pnlMenuItem, psItem)
         f.fgTmp.Row = 1
         Return f
     End Function

@@ -15,7 +15,7 @@ Public Class MenuTests
     Private Function StartWithLine(ByVal ParamArray psSQL() As String) As fmAP403
         Dim f = Start("", {"INSERT INTO MENUTYPE (TypeNo, TypeName) VALUES (1, '麵包')",
                            "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, Price1) VALUES (1, 1, '吐司', 30)"}.Concat(psSQL).ToArray())
-        Press(f.pnlMenuItem, "吐司")
+        TestApp.Press(f.pnlMenuItem, "吐司")
         Return f
     End Function
 
@@ -25,13 +25,9 @@ Public Class MenuTests
                       "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, ItemType, Price1) VALUES (1, 1, '早餐組', 'S1', 80)",
                       "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, ItemType, Price1, Remark, CtrlFlag) VALUES " &
                       "(10001, 1, '吐司', 'Q2', 20, '早餐組', 'C'), (10001, 2, '奶茶', '', 30, '早餐組', 'C'), (10001, 3, '果醬', 'Q0', 5, '早餐組', 'C')")
-        Press(f.pnlMenuItem, "早餐組")
+        TestApp.Press(f.pnlMenuItem, "早餐組")
         Return f
     End Function
-
-    Private Sub Press(ByVal pPanel As Control, ByVal psText As String)
-        pPanel.Controls.OfType(Of Button)().First(Function(b) b.Visible AndAlso b.Text = psText).PerformClick()
-    End Sub
 
     ''' <summary>The given columns of a list line, joined by "|".</summary>
     Private Function Cells(ByVal f As fmAP403, ByVal piRow As Integer, ByVal ParamArray piCols() As Integer) As String
@@ -54,9 +50,9 @@ Public Class MenuTests
             Assert.Equal(36, vCaps.Length)
             Assert.Equal({"T1", "T35", "下一頁"}, {vCaps(0), vCaps(34), vCaps(35)})
             Assert.Equal(Color.Red.ToArgb, f.pnlMenuType.Controls.OfType(Of Button)().First(Function(b) b.Text = "T2").BackColor.ToArgb)
-            Press(f.pnlMenuType, "下一頁")
+            TestApp.Press(f.pnlMenuType, "下一頁")
             Assert.Equal({"T36", "T37", "下一頁"}, TestApp.Captions(f.pnlMenuType))
-            Press(f.pnlMenuType, "下一頁")
+            TestApp.Press(f.pnlMenuType, "下一頁")
             Assert.Equal("T1", TestApp.Captions(f.pnlMenuType)(0))
         Finally
             f.Close()
@@ -100,7 +96,7 @@ Public Class MenuTests
         Dim f = Start("", "INSERT INTO MENUTYPE (TypeNo, TypeName, Discount) VALUES (1, '麵包', 80)",
                       "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, ItemCode, Price1, Price2) VALUES (1, 1, '吐司', 'B01', 30, 25)")
         Try
-            Press(f.pnlMenuItem, "吐司")
+            TestApp.Press(f.pnlMenuItem, "吐司")
             Assert.Equal("1|吐司|1|30|30|1|B01|24|20", Cells(f, 1, 0, 1, 3, 4, 5, 6, 14, 16, 17))
             Assert.Equal("數量:1  金額:30", f.lblTotal.Text)
         Finally
@@ -114,7 +110,7 @@ Public Class MenuTests
         Dim f = Start("", "INSERT INTO MENUTYPE (TypeNo, TypeName, Discount) VALUES (1, '麵包', 80)",
                       "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, KPType, Price1) VALUES (1, 1, '吐司', '-K1', 30)")
         Try
-            Press(f.pnlMenuItem, "吐司")
+            TestApp.Press(f.pnlMenuItem, "吐司")
             Assert.Equal("K1|30", Cells(f, 1, 9, 16))
         Finally
             f.Close()
@@ -148,11 +144,11 @@ Public Class MenuTests
                                                vMsg = m.lblMsg.Text
                                                m.cmdOK.PerformClick()
                                            End Sub)
-            Press(f.pnlMenuItem, "紙袋")
+            TestApp.Press(f.pnlMenuItem, "紙袋")
             Assert.Contains("無法輸入 轉出 或是 損耗資料", vMsg)
             Assert.Equal(1, f.fgTmp.Rows)
-            Press(f.pnlMenuType, "蛋糕")
-            Press(f.pnlMenuItem, "乳酪蛋糕")
+            TestApp.Press(f.pnlMenuType, "蛋糕")
+            TestApp.Press(f.pnlMenuItem, "乳酪蛋糕")
             Assert.Equal("乳酪蛋糕", Cells(f, 1, 1))
         Finally
             f.Close()
@@ -235,8 +231,8 @@ Public Class MenuTests
         Dim f = Start("MILK", "INSERT INTO MENUTYPE (TypeNo, TypeName) VALUES (901, '生產')",
                       "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName) VALUES (901, 1, '鮮奶'), (901, 2, '優格')")
         Try
-            Press(f.pnlMenuItem, "鮮奶")
-            Press(f.pnlMenuItem, "優格")
+            TestApp.Press(f.pnlMenuItem, "鮮奶")
+            TestApp.Press(f.pnlMenuItem, "優格")
             f.fgTmp.Row = 1
             f.cmdPrice4.Visible = True
             f.cmdPrice4.PerformClick()

@@ -15,10 +15,6 @@ Public Class SetAutoTests
         Return TestApp.StartMain(psCustApp)
     End Function
 
-    Private Sub PressItem(ByVal f As fmAP403, ByVal psName As String)
-        f.pnlMenuItem.Controls.OfType(Of Button)().First(Function(b) b.Text = psName).PerformClick()
-    End Sub
-
     ' fmAP403's list: name, quantity and amount of each line.
     Private Function Lines(ByVal f As fmAP403) As String
         Return String.Join("|", Enumerable.Range(1, f.fgTmp.Rows - 1).Select(Function(r) f.fgTmp(r, 1) & " " & f.fgTmp(r, 3) & " " & f.fgTmp(r, 4)))
@@ -46,7 +42,7 @@ Public Class SetAutoTests
                                                vMsg = m.lblMsg.Text
                                                m.cmdOK.PerformClick()
                                            End Sub)
-            PressItem(f, "套餐A")
+            TestApp.Press(f.pnlMenuItem, "套餐A")
             Assert.True(f.Enabled)
             Assert.Equal("雞排,豬排,False,例湯|紅茶|True", vSeen)
             Assert.Equal("數量不足", vMsg)
@@ -90,7 +86,7 @@ Public Class SetAutoTests
                                                vMsg &= "," & m.lblMsg.Text
                                                m.cmdOK.PerformClick()
                                            End Sub)
-            PressItem(f, "套餐B")
+            TestApp.Press(f.pnlMenuItem, "套餐B")
             Assert.Equal("數量不足,輸入數量超過限制" & vbCrLf, vMsg)
             Assert.Equal("S1,True,False,False|漢堡,1,False,|S31,False,True|S1", vSeen)
             Assert.Equal("套餐B 1 0|漢堡 1 0|S1 1 0|S31 1 0", Lines(f))
@@ -124,7 +120,7 @@ Public Class SetAutoTests
                                                   k.cmd3.PerformClick()
                                                   k.cmdOK.PerformClick()
                                               End Sub)
-            PressItem(f, "套餐A")
+            TestApp.Press(f.pnlMenuItem, "套餐A")
             Assert.Equal("2,,2,2|2|紅茶", vSeen)
             Assert.Equal("套餐A 2 200|雞排 2 0|豬排 2 0|紅茶 2 0|例湯 2 0", Lines(f))
         Finally
@@ -159,7 +155,7 @@ Public Class SetAutoTests
                                              vSeen &= "|" & g.txtQty01.Text & "," & g.txtSetQty.Text
                                              g.cmdCancel.PerformClick()
                                          End Sub)
-            PressItem(f, "套餐G")
+            TestApp.Press(f.pnlMenuItem, "套餐G")
             Assert.Equal("D1,True,D31,|2|1,2|2,3", vSeen)
             Assert.Equal("套餐G 1 0|D1 1 0|D31 1 0", Lines(f))
         Finally
@@ -172,11 +168,11 @@ Public Class SetAutoTests
                       "(1, 2, '套餐M', 'MM', '', '', 0), (2101, 1, '湯麵', '', 'LV1', '套餐M', 0), (2101, 2, '乾麵', '', 'LV1', '套餐M', 0), " &
                       "(1, 3, '套餐C', 'S1', '', '', 90), (2101, 1, '水餃', '', 'LV1', '套餐C', 0), (2101, 2, '鍋貼', '', 'LV1', '套餐C', 0)")
         Try
-            PressItem(f, "白飯")
+            TestApp.Press(f.pnlMenuItem, "白飯")
             TestApp.Drive(Of fmSetAuto)(Sub(d) d.cmdCancel.PerformClick())
-            PressItem(f, "套餐M")
+            TestApp.Press(f.pnlMenuItem, "套餐M")
             TestApp.Drive(Of fmSetAuto)(Sub(d) d.cmdCancel.PerformClick())
-            PressItem(f, "套餐C")
+            TestApp.Press(f.pnlMenuItem, "套餐C")
             Assert.Equal("白飯 1 10", Lines(f))
         Finally
             f.Close()
@@ -197,7 +193,7 @@ Public Class SetAutoTests
                                                vSeen &= "," & m.lblMsg.Text
                                                m.cmdOK.PerformClick()
                                            End Sub)
-            PressItem(f, "套餐A")
+            TestApp.Press(f.pnlMenuItem, "套餐A")
             Assert.Equal("False,False,還沒有完成選擇", vSeen)
             Assert.Equal(1, f.fgTmp.Rows)
         Finally
@@ -211,7 +207,7 @@ Public Class SetAutoTests
                       "(2101, 1, '甲', '', 'LV1', '任選三樣'), (2101, 2, '乙', '', 'LV1', '任選三樣')")
         Try
             TestApp.Drive(Of fmSetAuto)(Sub(d) d.cmdItem02.PerformClick())
-            PressItem(f, "任選三樣")
+            TestApp.Press(f.pnlMenuItem, "任選三樣")
             Assert.Equal("任選三樣 1 0|乙 3 0", Lines(f))
         Finally
             f.Close()

@@ -20,6 +20,11 @@ Public Module TestApp
         Return f
     End Function
 
+    ''' <summary>Presses the visible button with this caption on a panel, as a user would.</summary>
+    Public Sub Press(ByVal pPanel As Control, ByVal psText As String)
+        pPanel.Controls.OfType(Of Button)().First(Function(b) b.Visible AndAlso b.Text = psText).PerformClick()
+    End Sub
+
     ''' <summary>The visible buttons' captions on a panel, in tab order.</summary>
     Public Function Captions(ByVal pPanel As Control) As String()
         Return pPanel.Controls.OfType(Of Button)().Where(Function(b) b.Visible).OrderBy(Function(b) b.TabIndex).Select(Function(b) b.Text).ToArray()
