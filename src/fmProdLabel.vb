@@ -185,7 +185,7 @@ ErrorHandler:
         vSQL &= "   And itemname = " & QuotStr(txtItemName.Text, False)
         goFC.Execute(vSQL, 0)
 
-        Me.Hide()
+        Me.DialogResult = Windows.Forms.DialogResult.OK   ' not Hide(): under Mono that leaves fmAP403 disabled
 
 ExitSub:
         On Error Resume Next
@@ -199,7 +199,7 @@ ErrorHandler:
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         On Error Resume Next
         mbOK = False
-        Me.Hide()
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
 

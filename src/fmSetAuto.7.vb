@@ -112,7 +112,7 @@ ErrProc:
 
         '   取消回傳值
         mbCancel = False
-        Me.Hide()
+        Me.DialogResult = Windows.Forms.DialogResult.OK   ' not Hide(): under Mono that leaves fmAP403 disabled
 
 
 ExitProc:

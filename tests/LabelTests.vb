@@ -114,15 +114,20 @@ Public Class LabelTests
         End Try
     End Sub
 
-    ' After a label is printed, closing the dialog with its close box prints nothing.
+    ' After 列印 and after 離開 the main window takes clicks again; after a label is printed,
+    ' closing the dialog with its close box or 離開 prints nothing.
     <Fact>
-    Public Sub CloseBoxAfterAPrintPrintsNothing()
+    Public Sub AfterAPrintCloseBoxAndCancelPrintNothing()
         Dim f = StartWithItem("TDP_35C", "吐司")
         Try
             DialogAnswer.Answer(Of fmProdLabel)(Sub(d) d.BeginInvoke(Sub() d.cmdPrint.PerformClick()))
+            f.cmdPrintLabel.PerformClick()
+            Assert.True(f.Enabled)
             DialogAnswer.Answer(Of fmProdLabel)(Sub(d) d.BeginInvoke(Sub() d.Close()))
             f.cmdPrintLabel.PerformClick()
+            DialogAnswer.Answer(Of fmProdLabel)(Sub(d) d.BeginInvoke(Sub() d.cmdCancel.PerformClick()))
             f.cmdPrintLabel.PerformClick()
+            Assert.True(f.Enabled)
             Assert.Single(TestApp.Spooled())
         Finally
             Done(f)

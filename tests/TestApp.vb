@@ -9,8 +9,15 @@ Public Module TestApp
         Next
     End Sub
 
-    ''' <summary>Reads the settings as the start does, then makes and shows fmAP403.</summary>
+    ''' <summary>
+    ''' Reads the settings as the start does, then makes and shows fmAP403. The dialogs' default
+    ''' instances are dropped first, so each is new as in a new run (under Mono a dialog keeps its
+    ''' last DialogResult, and that changes how its next close by Hide treats the form under it).
+    ''' </summary>
     Public Function StartMain(Optional ByVal psCustApp As String = "") As fmAP403
+        For Each p In GetType(AP403.My.MyProject.MyForms).GetProperties().Where(Function(x) GetType(Form).IsAssignableFrom(x.PropertyType))
+            p.SetValue(AP403.My.MyProject.Forms, Nothing)
+        Next
         TestDb.OpenDB()
         bmBase.LoadSettings()
         bmBase.gvCustApp = psCustApp
