@@ -523,6 +523,8 @@ ErrProc:
             End If
         Next
         Call DisplayItem(True, "")
+        cmdPrev.Visible = False
+        cmdNext.Visible = fgItemSetLevel.Rows > 1
 
 ExitProc:
         On Error Resume Next
@@ -565,6 +567,8 @@ ErrProc:
         Next
 
         Call DisplayItem(True, "")
+        cmdPrev.Visible = False
+        cmdNext.Visible = fgItemSetLevel.Rows > 1
 
 ExitProc:
         On Error Resume Next
@@ -606,6 +610,8 @@ ErrProc:
             End If
         Next
         Call DisplayItem(True, "")
+        cmdPrev.Visible = False
+        cmdNext.Visible = fgItemSetLevel.Rows > 1
 
 ExitProc:
         On Error Resume Next
@@ -651,7 +657,7 @@ ErrProc:
         '   輸入值大於要求
         If ValFS(sNum) < 0 Then GoTo ExitProc
 
-        If MaxItemCheck(CInt(sNum), bCheckMaxItem) = False Then
+        If MaxItemCheck(CInt(sNum) - ValFS(mQtyTextList(iIdx).Text), bCheckMaxItem) = False Then
             Dim sMsg As String = _T("輸入數量超過限制", "") & vbCrLf
             frmMsg.ShowMsg(sMsg, "", False)
         Else

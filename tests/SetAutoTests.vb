@@ -94,6 +94,7 @@ Public Class SetAutoTests
             f.Close()
         End Try
     End Sub
+    ' 數量 on a later level goes back to the first level, its step buttons as the set opened.
     <Fact>
     Public Sub SetQuantityAndQuantityBoxes()
         Dim f = Start("", SetA)
@@ -101,8 +102,9 @@ Public Class SetAutoTests
         Try
             TestApp.Drive(Of fmSetAuto)(Sub(d)
                                             d.cmdItem01.PerformClick()
+                                            d.cmdNext.PerformClick()
                                             d.cmdQty.PerformClick()
-                                            vSeen = d.txtSetQty.Text & "," & d.txtQty01.Text & "," & d.fgS2Item.Rows & "," & d.fgS2Item(1, 7)
+                                            vSeen = d.txtSetQty.Text & "," & d.txtQty01.Text & "," & d.fgS2Item.Rows & "," & d.fgS2Item(1, 7) & "," & d.cmdPrev.Visible & "," & d.cmdNext.Visible
                                             Tap(d.txtQty02, "OnDoubleClick")
                                             Tap(d.txtQty02)
                                             vSeen &= "|" & d.txtQty02.Text
@@ -121,12 +123,44 @@ Public Class SetAutoTests
                                                   k.cmdOK.PerformClick()
                                               End Sub)
             TestApp.Press(f.pnlMenuItem, "套餐A")
-            Assert.Equal("2,,2,2|2|紅茶", vSeen)
+            Assert.Equal("2,,2,2,False,True|2|紅茶", vSeen)
             Assert.Equal("套餐A 2 200|雞排 2 0|豬排 2 0|紅茶 2 0|例湯 2 0", Lines(f))
         Finally
             f.Close()
         End Try
     End Sub
+
+    ' A quantity keyed on a double-tapped box replaces the item's: only the difference counts
+    ' against the level's limit (雞排 at 1, keyed 2, fills a level of at most 2).
+    <Fact>
+    Public Sub DoubleTapQuantityCountsOnlyTheDifference()
+        Dim f = Start("", SetA)
+        Dim vSeen As String = "", vMsg As String = ""
+        Try
+            TestApp.Drive(Of fmSetAuto)(Sub(d)
+                                            d.cmdItem01.PerformClick()
+                                            Tap(d.txtQty01, "OnDoubleClick")
+                                            vSeen = d.cmdItem01.Text
+                                            d.cmdOK.PerformClick()
+                                            d.cmdItem01.PerformClick()
+                                        End Sub)
+            DialogAnswer.Answer(Of frmNumKey)(Sub(k)
+                                                  k.cmd2.PerformClick()
+                                                  k.cmdOK.PerformClick()
+                                              End Sub)
+            DialogAnswer.Answer(Of frmMsg)(Sub(m)
+                                               vMsg = m.lblMsg.Text
+                                               m.cmdOK.PerformClick()
+                                           End Sub)
+            TestApp.Press(f.pnlMenuItem, "套餐A")
+            Assert.Equal("紅茶", vSeen)
+            Assert.Equal("數量不足", vMsg)
+            Assert.Equal("套餐A 1 100|雞排 2 0|紅茶 1 0|例湯 1 0", Lines(f))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub GroupItemPicksComeBackAsSubLines()
         Dim f = Start("", "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, ItemType, CtrlFlag, Remark) VALUES (1, 1, '套餐G', 'S1', '', ''), " &
