@@ -304,13 +304,14 @@ ErrHand:
             Dim dPrice As Decimal = fgTmp(tRow, 5)
             Dim dTotal As Decimal
             dQty = dQty - 1
+            fgTmp(tRow, 3) = dQty
+            AdjustS2Qty()
             ' Reaching exactly zero removes the row rather than keeping a zero-quantity line. The
             ' totals are recalculated in both branches.
             If dQty = 0 Then
                 fgTmp.RemoveItem(tRow)
                 CalcTotal()
             Else
-                fgTmp(tRow, 3) = dQty
                 ' The amount always comes from the price column, never from the old amount. For
                 ' example, a quantity of 3 at 25.5 becomes 2 at 51.
                 dTotal = dQty * dPrice
@@ -338,6 +339,7 @@ ErrHand:
             ' For example, a quantity of 2 at 10 becomes 3, and the amount becomes 30.
             dQty = dQty + 1
             fgTmp(tRow, 3) = dQty
+            AdjustS2Qty()
             dTotal = dQty * dPrice
             fgTmp(tRow, 4) = dTotal
             CalcTotal()
@@ -365,6 +367,9 @@ ErrHand:
             ' and the totals untouched.
             If frmNumKey.ShowInput(st_out, "", "") Then
                 dQty = Val(st_out)
+                ' The quantity keyed in replaces the old one. It is not added to it.
+                fgTmp(tRow, 3) = dQty
+                AdjustS2Qty()
                 ' Keying 0, or text that Val reads as 0, deletes the row.
                 If dQty = 0 Then
                     fgTmp.RemoveItem(tRow)
@@ -372,8 +377,6 @@ ErrHand:
                 Else
                     dPrice = fgTmp(tRow, 5)
                     dTotal = dQty * dPrice
-                    ' The quantity keyed in replaces the old one. It is not added to it.
-                    fgTmp(tRow, 3) = dQty
                     fgTmp(tRow, 4) = dTotal
                     CalcTotal()
                 End If

@@ -131,6 +131,29 @@ Public Class MenuTests
         End Try
     End Sub
 
+    ' +1, -1 and 數量 on a combo line scale its component lines by their RowData; at 0 they go with
+    ' it, up to the next combo.
+    <Fact>
+    Public Sub ComboQuantityScalesItsComponentLines()
+        Dim f = StartWithCombo()
+        Try
+            TestApp.Press(f.pnlMenuItem, "早餐組")
+            f.fgTmp.Row = 1
+            f.cmdQtyAdd.PerformClick()
+            Assert.Equal("2|160|4|80|2|60", Cells(f, 1, 3, 4) & "|" & Cells(f, 2, 3, 4) & "|" & Cells(f, 3, 3, 4))
+            f.cmdQtyMinus.PerformClick()
+            Assert.Equal("1|2|1", Cells(f, 1, 3) & "|" & Cells(f, 2, 3) & "|" & Cells(f, 3, 3))
+            DialogAnswer.Answer(Of frmNumKey)(Sub(k)
+                                                  k.txtValue.Text = "0"
+                                                  k.cmdOK.PerformClick()
+                                              End Sub)
+            f.cmdQty.PerformClick()
+            Assert.Equal("早餐組 1|吐司 2|奶茶 1", String.Join("|", Enumerable.Range(1, f.fgTmp.Rows - 1).Select(Function(r) Cells(f, r, 1, 3).Replace("|", " "))))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     ' MILK: under 耗損 only the listed categories take lines; others are refused with a message.
     <Fact>
     Public Sub MilkRefusesWriteOffInOtherCategories()
