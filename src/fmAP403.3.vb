@@ -70,6 +70,8 @@ Partial Public Class fmAP403
             ' they are.
             If discount > 0 And discount < 100 Then
                 pItem.Price1 = Int(pItem.Price1 * (discount / 100) + 0.5)
+                pItem.Price = pItem.Price1
+                pItem.Amt = pItem.Price
                 If pItem.Price2 <> C_ITEMPRICEOFF Then
                     pItem.Price2 = Int(pItem.Price2 * (discount / 100) + 0.5)
                 End If
@@ -161,6 +163,7 @@ Partial Public Class fmAP403
                             ' This must come after the quantity step, because the quantity is read
                             ' from the original ItemType.
                             pitem1.ItemType = "S2"
+                            pitem1.Amt = pitem1.Price * pitem1.Qty
                             If pitem1.Qty > 0 Then
                                 AddFgTmp(pitem1)
                                 Me.fgTmp.Row = Me.fgTmp.Rows - 1

@@ -223,9 +223,11 @@ ErrorHandler: 'ERROR HANDLER
 			vdFMoney = vdFMoney + ValFS(fgTmp(i, 4))
 			vdFQty = vdFQty + ValFS(fgTmp(i, 3))
 		Next i
-		' When the total quantity is zero or less, the label keeps its previous text.
+		' When the total quantity is zero or less, the label is cleared as for an empty list.
 		If (vdFQty > 0) Then
 			lblTotal.Text = _T("數量", "") & ":" & CStr(vdFQty) & " " & _T(" 金額", "") & ":" & FormatFS(vdFMoney, gAmtFmt)
+		Else
+			lblTotal.Text = ""
 		End If
 ExitSub: 'EXIT
 		On Error Resume Next
@@ -381,10 +383,11 @@ ErrorHandler: 'ERROR HANDLER
         cmdNextPage.Visible = False
         cmdPrevPage.Visible = False
         ' Reset every slot first, so buttons left from the previous page or type do not stay
-        ' visible.
+        ' visible or keep their colour.
         For i = 0 To viItemMax - 1
             mItemButtonList.Item(i).Tag = -1
             mItemButtonList.Item(i).Visible = False
+            mItemButtonList.Item(i).BackColor = Color.Ivory
         Next i
         vItemIdx = 0
         Do While Not (vRs.EOF)

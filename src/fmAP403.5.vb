@@ -89,6 +89,7 @@ Partial Public Class fmAP403
             ' For a yyyyMMdd value, Mid from position 3 gives yyMMdd, so index 7 gives "P" +
             ' yyMMdd + "-07"; an index above 99 gives three digits.
             mvProdIDC = "P" & Mid(mvCustom2, 3, 6) & "-" & FormatFS(mvIndex, "00")
+            If CheckProdAmt(mvProdIDC) = False Then GoTo EndProc
 
             mrProdH.OPDate = mvProdDate
             mrProdH.ProdID = mvProdIDC
@@ -107,6 +108,7 @@ Partial Public Class fmAP403
             If frmSure.ShowMsg(mvMsg, "", 1) = False Then
                 GoTo EndProc
             End If
+            If CheckProdAmt(mvProdIDC) = False Then GoTo EndProc
             ' Only the ProdI lines are removed, matched by ProdID alone; the header stays, and the
             ' same ProdID is reused for the rewritten lines.
             DelProdID(mvProdIDC)
@@ -166,8 +168,8 @@ Partial Public Class fmAP403
             If ValFS(mrProdI.Qty) = 0 Then
                 GoTo NextRow
             End If
-            ' Price times Qty must equal Amt exactly, so a row whose amount was rounded stops the
-            ' save at that row, after the header and earlier rows are already written.
+            ' Price times Qty must equal Amt exactly. CheckProdAmt has already checked every row
+            ' before the header or any line was written.
             If mrProdI.Price * mrProdI.Qty <> mrProdI.Amt Then
                 mvMsg = "生產批次:" & mvProdIDC & "/金額錯誤-品項:" & mrProdI.ItemName
                 DisplblMsg(lblMsg, mvMsg, 0)
@@ -210,6 +212,27 @@ ErrHandle:
         GoTo EndProc
         Resume Next
     End Sub
+
+    ''' <summary>
+    ''' Checks every row with a quantity, as the save loop does, before anything is written: Price
+    ''' times Qty must equal Amt. The first row that fails is shown and logged, and False returned.
+    ''' </summary>
+    Private Function CheckProdAmt(ByVal psProdID As String) As Boolean
+        Dim vLine As New PRODI
+        For vRow As Integer = 1 To fgTmp.Rows - 1
+            vLine.Price = fgTmp(vRow, 5)
+            vLine.Qty = fgTmp(vRow, 3)
+            vLine.Amt = fgTmp(vRow, 4)
+            If ValFS(vLine.Qty) <> 0 And vLine.Price * vLine.Qty <> vLine.Amt Then
+                Dim vMsg As String = "生產批次:" & psProdID & "/金額錯誤-品項:" & fgTmp(vRow, 1)
+                DisplblMsg(lblMsg, vMsg, 0)
+                WriteLog(vMsg)
+                Return False
+            End If
+        Next
+        Return True
+    End Function
+
     Private Sub cmdProdID_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdProdID.Click
         Dim mvLocate, mvMsg As String
         Dim mvDate As Object

@@ -97,6 +97,7 @@ Partial Public Class fmAP403
 ' again in case the error came after WaitCursor.
 ExitHere:
         On Error Resume Next
+        vsp.Dispose()
         Cursor = System.Windows.Forms.Cursors.Default
         fgTmp.Focus()
         Exit Sub
@@ -191,6 +192,7 @@ ErrHand:
         vsp.ShowDialog()
 ExitHere:
         On Error Resume Next
+        vsp.Dispose()
         Cursor = System.Windows.Forms.Cursors.Default
         fgTmp.Focus()
         Exit Sub
@@ -283,6 +285,7 @@ ErrHand:
         vsp.ShowDialog()
 ExitHere:
         On Error Resume Next
+        vsp.Dispose()
         Cursor = System.Windows.Forms.Cursors.Default
         fgTmp.Focus()
         Exit Sub

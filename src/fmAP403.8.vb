@@ -117,13 +117,14 @@ Partial Public Class fmAP403
 					fgTmp.Row = fgTmp.Rows - 1
 					fgTmp.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, fgTmp.Rows - 1, 1) = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
 					fgTmp.RowHidden(fgTmp.Rows - 1) = True
-					' Keeps the per-bundle multiplier, e.g. 6 \ 2 = 3.
-					fgTmp.RowData(fgTmp.Rows - 1) = nQty \ nBase
+					' Keeps the per-bundle multiplier, e.g. 6 / 2 = 3, or 1.5 / 0.5 = 3 for a quantity
+					' keyed with a point.
+					fgTmp.RowData(fgTmp.Rows - 1) = nQty / nBase
 				Else
 					fgTmp.AddItem(RowText, CInt(nRow))
 					fgTmp.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, CInt(nRow), 1) = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
 					fgTmp.RowHidden(CInt(nRow)) = True
-					fgTmp.RowData(CInt(nRow)) = nQty \ nBase
+					fgTmp.RowData(CInt(nRow)) = nQty / nBase
 					nRow = nRow + 1
 				End If
 				RS.MoveNext()

@@ -79,7 +79,41 @@ Public Class BatchTests
             f.CmdOK.PerformClick()
             Assert.Equal("生產批次:" & msToday & "01/金額錯誤-品項:吐司", f.lblMsg.Text)
             Assert.Empty(Q("SELECT * FROM PRODI"))
+            Assert.Empty(Q("SELECT * FROM PRODH"))
             Assert.Equal(2, f.fgTmp.Rows)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' The same stop on a queried batch comes before its old lines are removed.
+    <Fact>
+    Public Sub OKOnAQueriedBatchStopsBeforeItsLinesGo()
+        TestApp.Reset(Menu, Items, Batch("01"))
+        Dim f = TestApp.StartMain()
+        Try
+            Pick(msToday & "01")
+            f.cmdQuery.PerformClick()
+            f.fgTmp(2, 4) = 49
+            Sure(True)
+            f.CmdOK.PerformClick()
+            Assert.Equal("生產批次:" & msToday & "01/金額錯誤-品項:菠蘿", f.lblMsg.Text)
+            Assert.Equal({"1|吐司|1", "2|菠蘿|2"}, Q("SELECT ListNo, ItemName, Qty FROM PRODI ORDER BY ListNo"))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' YNK: a combo's component lines carry price times quantity, so the batch saves with them.
+    <Fact>
+    Public Sub OKSavesAYnkComboWithItsComponentLines()
+        TestApp.Reset(Menu, "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, ItemType, Price1, Remark, CtrlFlag) VALUES " &
+                      "(1, 1, '早餐組', 'S1', 80, '', ''), (10001, 1, '火腿', 'Q2', 20, '早餐組', 'C'), (10001, 2, '奶茶', '', 30, '早餐組', 'C')")
+        Dim f = TestApp.StartMain("YNK")
+        Try
+            TestApp.Press(f.pnlMenuItem, "早餐組")
+            f.CmdOK.PerformClick()
+            Assert.Equal({"早餐組|1|80", "火腿|2|40", "奶茶|1|30"}, Q("SELECT ItemName, Qty, Amt FROM PRODI ORDER BY ListNo"))
         Finally
             f.Close()
         End Try

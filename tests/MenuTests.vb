@@ -90,15 +90,16 @@ Public Class MenuTests
         End Try
     End Sub
 
-    ' Job 2: an item button adds a line at price 1, quantity 1; the category discount goes into its prices 1-3.
+    ' Job 2: an item button adds a line at price 1, quantity 1; the category discount goes into its
+    ' prices 1-3 and the line's price and amount.
     <Fact>
     Public Sub ItemButtonAddsLineWithCategoryDiscount()
         Dim f = Start("", "INSERT INTO MENUTYPE (TypeNo, TypeName, Discount) VALUES (1, '麵包', 80)",
                       "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, ItemCode, Price1, Price2) VALUES (1, 1, '吐司', 'B01', 30, 25)")
         Try
             TestApp.Press(f.pnlMenuItem, "吐司")
-            Assert.Equal("1|吐司|1|30|30|1|B01|24|20", Cells(f, 1, 0, 1, 3, 4, 5, 6, 14, 16, 17))
-            Assert.Equal("數量:1  金額:30", f.lblTotal.Text)
+            Assert.Equal("1|吐司|1|24|24|1|B01|24|20", Cells(f, 1, 0, 1, 3, 4, 5, 6, 14, 16, 17))
+            Assert.Equal("數量:1  金額:24", f.lblTotal.Text)
         Finally
             f.Close()
         End Try
@@ -308,6 +309,25 @@ Public Class MenuTests
             Assert.Equal("組合|2", Cells(f, 1, 2, 6))
             Assert.Equal("吐司片|組合|6|30|3|紙袋|組合|2|2|3", Cells(f, 2, 1, 2, 3, 4, 6) & "|" & Cells(f, 3, 1, 2, 3, 4, 6))
             Assert.True(f.fgTmp.RowHidden(2))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' 組合 on a quantity keyed with a point: each component keeps its whole multiplier (0.5 x Q3 = 1.5).
+    <Fact>
+    Public Sub PackAQuantityKeyedWithAPoint()
+        Dim f = StartWithLine(Bundle)
+        Try
+            DialogAnswer.Answer(Of frmNumKey)(Sub(k)
+                                                  k.txtValue.Text = "0.5"
+                                                  k.cmdOK.PerformClick()
+                                              End Sub)
+            f.cmdQty.PerformClick()
+            f.cmdItemPack.Visible = True
+            f.cmdItemPack.PerformClick()
+            Assert.Equal("吐司片|1.5|7.5|紙袋|0.5|0.5", Cells(f, 2, 1, 3, 4) & "|" & Cells(f, 3, 1, 3, 4))
+            Assert.Equal(3, CInt(f.fgTmp.RowData(2)))
         Finally
             f.Close()
         End Try
