@@ -234,9 +234,6 @@ Partial Public Class fmSetAuto
                     vWK = fgS2Item.Item(i, 5)
                     mvRowNoS2ItemName = fgS2Item.Item(i, 3)
 
-                    ' Line amount is quantity times unit price, e.g. 2 at 15 gives 30.
-                    mc = i1 * mcS2Price
-
                     vsTypeNoItemName = fgS2Item.Item(i, fgS2Item_ItemCode)
                     mvItemNote = fgS2Item.Item(i, fgS2Item_ItemNote)
                     mvSubItemName = fgS2Item.Item(i, 9)
@@ -249,10 +246,14 @@ Partial Public Class fmSetAuto
                         i2 = i1 - 1
                         i1 = 1
                     End If
+                    ' Line amount is quantity times unit price, e.g. 2 at 15 gives 30; a "稍後" row
+                    ' and each copy carry the amount of one.
+                    mc = i1 * mcS2Price
 
                     ' Column 5 holds a code: "Q3" or "3" sets quantity data 3 and makes the row
                     ' S2, empty or "-" makes it S2, and codes starting with A, T or S are kept as
-                    ' they are.
+                    ' they are. Each item starts with no quantity data of its own.
+                    vQtyData = 0
                     Select Case Mid(vWK, 1, 1)
                         Case "Q"
                             vQtyData = Convert.ToInt32(ValFS(Mid(vWK, 2)))
@@ -330,11 +331,11 @@ Partial Public Class fmSetAuto
                             pGrid.Cell(CellPropertySettings.flexcpForeColor, pGrid.Rows - 1, 1) = Color.Red
                     End Select
 
-                    ' Copies reuse the same row text and get only column 0 renumbered and their
-                    ' colours set again.
+                    ' Copies reuse the same row text and get only column 0 renumbered (row index
+                    ' minus the base, as the first row) and their colours set again.
                     For j = 1 To i2
                         pGrid.AddItem(mvNextItem)
-                        pGrid.Item(pGrid.Rows - 1, 0) = pGrid.Rows - vRowBase
+                        pGrid.Item(pGrid.Rows - 1, 0) = pGrid.Rows - 1 - vRowBase
 
                         Select Case vWK.ToUpper
                             Case "S2", "SX"

@@ -169,9 +169,10 @@ ExitHandler:
         On Error Resume Next
         Exit Sub
 ErrorHandler:
-        ' After logging, Resume Next continues at the following statement, so later steps still
-        ' run with whatever values were set.
+        ' After logging, the rest is skipped, so no row is added or changed with values left
+        ' unset by the failed step.
         ErrorProc("fmSetAuto_WriteItemFG")
+        Resume ExitHandler
         Resume Next
     End Sub
 
@@ -386,6 +387,7 @@ ExitHandler:
         Exit Sub
 ErrorHandler:
         ErrorProc("fmSetAuto_WriteItemFG_Split")
+        Resume ExitHandler
         Resume Next
     End Sub
 

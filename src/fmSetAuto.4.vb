@@ -72,18 +72,20 @@ Partial Public Class fmSetAuto
             vGroupKey = "" & rsTmp!ItemName
             dPrice1 = ValFS("" & rsTmp!Price1)
             ' Each non-empty piece of the group name between slashes becomes a CtrlFlag LIKE
-            ' match, so "A/B" lists items whose CtrlFlag contains A or B.
+            ' match, so "A/B" lists items whose CtrlFlag contains A or B. The first match written
+            ' takes no OR, and a name with no piece returns False as a bare "T" does.
             arrGroup = Split(vGroupKey, "/")
             GCtrlFlag = " Where CtrlFlag <> '' AND ( "
             For i = 0 To UBound(arrGroup)
                 If arrGroup(i) <> "" Then
-                    If i = 0 Then
+                    If GCtrlFlag.EndsWith("( ") Then
                         GCtrlFlag = GCtrlFlag + " CtrlFlag like " & QuotStr("%" & arrGroup(i) & "%", False) & " "
                     Else
                         GCtrlFlag = GCtrlFlag + " OR CtrlFlag like " & QuotStr("%" & arrGroup(i) & "%", False) & " "
                     End If
                 End If
             Next
+            If GCtrlFlag.EndsWith("( ") Then Exit Function
 
             GCtrlFlag = GCtrlFlag & " ) "
 

@@ -73,10 +73,12 @@ Partial Public Class fmSetAuto
                 End If
                 bmADODB.vSQL = bmADODB.vSQL & "   AND ItemNo < " & iFirstItemNo
                 tmpRs = FitsDB.goFC.Execute(bmADODB.vSQL, 0)
+                ' With items before the stored start, that start is the previous page. It is
+                ' then cleared, so the next page up goes to the first page.
                 If tmpRs.EOF Then
                     iFirstItemNo = 0
                 Else
-                    iFirstItemNo = 0
+                    Me.cmdPageUP.Tag = ""
                 End If
             Case "DOWN"
                 iFirstItemNo = CInt(bmBase.ValFS(Me.cmdPageDown.Tag))
@@ -115,8 +117,8 @@ Partial Public Class fmSetAuto
                 iFirstItemNo = 0
         End Select
         ClearItem()
-        ' iFirstItemNo is above zero only after a page down, so this line never turns page-up on
-        ' for the first page.
+        ' iFirstItemNo is above zero only after a page down or a page up to a later page, so this
+        ' line never turns page-up on for the first page.
         If iFirstItemNo > 0 Then Me.cmdPageUP.Visible = True
 		'* 為了要表示可上下頁的設計|所以要抓多于30筆(當發現有30+1筆時|表示可以下一頁)
         bmADODB.vSQL = "SELECT *  "

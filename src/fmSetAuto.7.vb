@@ -413,7 +413,7 @@ ErrProc:
         '   KPtype
         If LeftFS(CStr(mKPtypeList(iIdx).Tag), 1) = "G" Then
             '   如果為最後一項，才清除第二份序列
-            If sIdx = 1 Then
+            If iNum = 1 Then
                 '   當選中最後，才把Group整組清除
                 Dim i As Integer
                 For i = fgS2Item.Rows - 1 To 1 Step -1
@@ -427,7 +427,7 @@ ErrProc:
             End If
         ElseIf LeftFS(CStr(mKPtypeList(iIdx).Tag), 1) = "T" Then
             '   如果為最後一項，才清除第二份序列
-            If sIdx = 1 Then
+            If iNum = 1 Then
                 '   當選中最後，才把Group整組清除
                 Dim i As Integer
                 For i = fgS2Item.Rows - 1 To 1 Step -1

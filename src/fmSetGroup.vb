@@ -268,9 +268,6 @@ ErrorHandler:
         Dim rtnValue As Boolean
         rtnValue = False
 
-        ' "T" makes a single item tap confirm the dialog at once, through cmdOK.PerformClick in
-        ' the item click handler.
-        mvGroupType = "T"
         mbCancel = True
 
         lblItemName.Text = pvItemName
@@ -400,6 +397,9 @@ ErrorHandler:
 
         DisplayItem()
         CCenterForm(Me)
+        ' "T" makes a single item tap confirm the dialog at once, through cmdOK.PerformClick in
+        ' the item click handler. It is set only for the showing, so an early exit leaves none.
+        mvGroupType = "T"
         ShowDialog()
         ' This is reset so that a later ShowForm on the same instance does not auto-confirm,
         ' because ShowForm never sets mvGroupType.

@@ -196,6 +196,79 @@ Public Class SetAutoTests
             f.Close()
         End Try
     End Sub
+    ' A type slot whose type has no items opens nothing and leaves the group dialog's next
+    ' showing waiting for 確認; a tap on a group slot's box at 1, not only slot 1's, clears it.
+    <Fact>
+    Public Sub EmptyTypeSlotThenGroupSlotBoxClears()
+        Dim f = Start("", "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, ItemType, KPType, CtrlFlag, Remark) VALUES (1, 1, '套餐H', 'S1', '', '', ''), " &
+                      "(2101, 1, '任選', '', 'T99', 'LV1', '套餐H'), (2101, 2, '可樂', '', '', 'LV1', '套餐H'), (2101, 3, '飲料組', 'G1', '', 'LV1', '套餐H'), " &
+                      "(2102, 1, 'D1', '', '', 'G1', ''), (2102, 2, 'D2', '', '', 'G1', '')")
+        Dim vSeen As String = ""
+        Try
+            TestApp.Drive(Of fmSetAuto)(Sub(d)
+                                            d.cmdItem01.PerformClick()
+                                            d.cmdItem03.PerformClick()
+                                            vSeen &= "|" & d.txtQty03.Text
+                                            Tap(d.txtQty03)
+                                            vSeen &= "," & d.txtQty03.Text & "," & d.fgS2Item.Rows
+                                            d.cmdOK.PerformClick()
+                                        End Sub)
+            TestApp.Drive(Of fmSetGroup)(Sub(g)
+                                             g.cmdItem01.PerformClick()
+                                             vSeen = g.DialogResult.ToString()
+                                             g.cmdOK.PerformClick()
+                                         End Sub)
+            TestApp.Press(f.pnlMenuItem, "套餐H")
+            Assert.Equal("None|1,0,1", vSeen)
+            Assert.Equal("套餐H 1 0", Lines(f))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' 上頁 on the third page of a level goes back to the second page, and from there to the first.
+    <Fact>
+    Public Sub PageUpGoesBackOnePage()
+        Dim f = Start("", "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, ItemType, CtrlFlag, Remark) VALUES (1, 1, '套餐P', 'S1', '1', '')",
+                      "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, CtrlFlag, Remark) SELECT 2101, g, 'S' || g, 'LV1', '套餐P' FROM generate_series(1, 61) g")
+        Dim vSeen As String = ""
+        Try
+            TestApp.Drive(Of fmSetAuto)(Sub(d)
+                                            d.cmdPageDown.PerformClick()
+                                            d.cmdPageDown.PerformClick()
+                                            vSeen = d.cmdItem01.Text
+                                            d.cmdPageUP.PerformClick()
+                                            vSeen &= "," & d.cmdItem01.Text
+                                            d.cmdPageUP.PerformClick()
+                                            vSeen &= "," & d.cmdItem01.Text
+                                            d.cmdCancel.PerformClick()
+                                        End Sub)
+            TestApp.Press(f.pnlMenuItem, "套餐P")
+            Assert.Equal("S61,S31,S1", vSeen)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' A "稍後" item taken twice comes as two lines of one, each with the amount of one; an item
+    ' without a quantity code takes no quantity data (RowData) from the Q2 item before it.
+    <Fact>
+    Public Sub LaterItemLinesCarryTheirOwnAmountAndQuantityData()
+        Dim f = Start("", "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, ItemType, CtrlFlag, Remark, Price1) VALUES (1, 1, '套餐D', 'S1', '4', '', 100), " &
+                      "(2101, 1, '可樂', 'Q2', 'LV1', '套餐D', 0), (2101, 2, '稍後綠茶', '', 'LV1', '套餐D', 5)")
+        Try
+            TestApp.Drive(Of fmSetAuto)(Sub(d)
+                                            d.cmdItem02.PerformClick()
+                                            d.cmdItem02.PerformClick()
+                                        End Sub)
+            TestApp.Press(f.pnlMenuItem, "套餐D")
+            Assert.Equal("套餐D 1 100|可樂 2 0|稍後綠茶 1 5|稍後綠茶 1 5", Lines(f))
+            Assert.Equal({2, 1}, {2, 3}.Select(Function(r) CInt(f.fgTmp.RowData(r))))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub CancelRemovesTheSetLineButNotForMM()
         Dim f = Start("", "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, ItemType, CtrlFlag, Remark, Price1) VALUES (1, 1, '白飯', '', '', '', 10), " &
