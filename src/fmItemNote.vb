@@ -94,6 +94,7 @@ Public Class fmItemNote
         End If
 
         ' Clearing also removes the designer template controls chkNote and cmdSeat from view.
+        DisposeNoteControls()
         Me.plItem.Controls.Clear()
         Me.plSeat.Controls.Clear()
         Me.Refresh()
@@ -155,6 +156,22 @@ InitFom_Error:
 
     Dim mCheckBoxList As New List(Of CheckBox)
     Dim mButtonList As New List(Of Button)
+
+    ''' <summary>
+    ''' The note boxes and seat buttons made for the last page are disposed with their fonts, and
+    ''' the lists emptied, before the next page or showing makes new ones.
+    ''' </summary>
+    Private Sub DisposeNoteControls()
+        Dim vList As New List(Of Control)(mCheckBoxList)
+        vList.AddRange(mButtonList)
+        For Each c As Control In vList
+            Dim f As Font = c.Font
+            c.Dispose()
+            f.Dispose()
+        Next
+        mCheckBoxList.Clear()
+        mButtonList.Clear()
+    End Sub
 
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
@@ -221,12 +238,14 @@ InitFom_Error:
             Else
                 lsT = "." & txtMenuNote.Text
             End If
-            lsC = "." & chkSel.Text
-            ' The note is found only as ".Name" inside the dotted text. If it is not found, for
-            ' example because the text was edited by hand, the price is left unchanged.
-            lsG = InStr(1, lsT, lsC)
+            lsC = "." & chkSel.Text & "."
+            ' The note is found only as a whole ".Name." inside the dotted text (a dot added at its
+            ' end), and only its first place is removed, so "Egg" leaves "EggRoll" and a second
+            ' "Egg" alone. If it is not found, for example because the text was edited by hand, the
+            ' price is left unchanged.
+            lsG = InStr(1, lsT & ".", lsC)
             If lsG >= 1 Then
-                lsT = Replace(lsT, lsC, "")
+                lsT = Strings.Left(lsT, lsG - 1) & Mid(lsT, lsG + Len(lsC) - 1)
                 mvAddPrice -= mvNotePrice
                 If Strings.Left(lsT, 1) = "-" Then
                     txtMenuNote.Text = "-" & Mid(lsT, 3)
@@ -332,6 +351,7 @@ cmdReturn_Click_Error:
         End If
 
         ' Rebuilding the boxes drops their checked state. The note text and mvAddPrice are kept.
+        DisposeNoteControls()
         Me.plItem.Controls.Clear()
         Me.plSeat.Controls.Clear()
         Me.Refresh()

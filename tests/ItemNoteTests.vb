@@ -52,6 +52,24 @@ Public Class ItemNoteTests
         Assert.Equal("退項 0", vNote & " " & vPrice)
     End Sub
 
+    ' Unchecking a note takes away that whole note once, not the longer note it begins.
+    <Fact>
+    Public Sub UncheckRemovesOnlyThatWholeNote()
+        TestApp.Reset("INSERT INTO MENUNOTE (TypeNo, ListNo, ItemNote, Remark) VALUES (1001, 1, '蛋$5', '雞排'), (1001, 2, '蛋黃$8', '雞排')")
+        bmBase.LoadSettings()
+        Dim vNote As String = "", vPrice As String = ""
+        TestApp.Drive(Of fmItemNote)(Sub(n)
+                                         Note(n, "蛋黃").Checked = True
+                                         Note(n, "蛋").Checked = True
+                                         Note(n, "蛋").Checked = False
+                                         n.cmdOK.PerformClick()
+                                     End Sub)
+        Using n As New fmItemNote
+            Assert.True(n.ShowForm("1001", vNote, vPrice, "雞排"))
+        End Using
+        Assert.Equal("蛋黃 8", vNote & " " & vPrice)
+    End Sub
+
     <Fact>
     Public Sub NextPageSeatsAndTheSeatPanelSetting()
         TestApp.Reset("INSERT INTO MENUNOTE (TypeNo, ListNo, ItemNote, Remark) SELECT 1001, g, 'N' || g, '雞排' FROM generate_series(1, 61) g")
@@ -61,8 +79,9 @@ Public Class ItemNoteTests
         Try
             TestApp.Drive(Of fmItemNote)(Sub(n)
                                              vSeen = n.plSeat.Visible & "," & n.cmdNextPage.Visible
+                                             Dim vFirstPage = n.plItem.Controls.OfType(Of CheckBox)().First()
                                              n.cmdNextPage.PerformClick()
-                                             vSeen &= "," & String.Join(",", n.plItem.Controls.OfType(Of CheckBox)().Where(Function(c) c.Visible).Select(Function(c) c.Text))
+                                             vSeen &= "," & vFirstPage.IsDisposed & "," & String.Join(",", n.plItem.Controls.OfType(Of CheckBox)().Where(Function(c) c.Visible).Select(Function(c) c.Text))
                                              Note(n, "N61").Checked = True
                                              n.plSeat.Controls.OfType(Of Button)().First(Function(b) CInt(b.Tag) = 12).PerformClick()
                                              n.chkShowSeatNo.Checked = False
@@ -72,7 +91,7 @@ Public Class ItemNoteTests
             Using n As New fmItemNote
                 Assert.True(n.ShowForm("1001", vNote, vPrice, "雞排"))
             End Using
-            Assert.Equal("True,True,N61,False", vSeen)
+            Assert.Equal("True,True,True,N61,False", vSeen)
             Assert.Equal("N61(12)", vNote)
             Assert.Equal("N", GetSetting("AP7", "WS", "chkShowSeatNo", ""))
         Finally
