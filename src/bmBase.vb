@@ -85,8 +85,8 @@ Public Module bmBase
     End Sub
 
     ''' <summary>Logs the current error to gERRFile only.</summary>
-    Public Sub ErrorSave(ByVal psWhere As String, ByVal psX As String)
-        IO.File.AppendAllText(gERRFile, Format(Now, "yyyy/MM/dd HH:mm:ss") & " " & psWhere & " #" & Err.Number & " " & Err.Description & " " & psX & vbCrLf)
+    Public Sub ErrorSave(ByVal psWhere As String, ByVal psDetail As String)
+        IO.File.AppendAllText(gERRFile, Format(Now, "yyyy/MM/dd HH:mm:ss") & " " & psWhere & " #" & Err.Number & " " & Err.Description & " " & psDetail & vbCrLf)
     End Sub
 
     ''' <summary>Appends a line with the time to gLOGFile.</summary>

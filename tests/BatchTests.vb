@@ -1,18 +1,18 @@
-' fmAP403's batch jobs: 確認 saves, date, query, batch delete, clear, the MILK production type, logs.
+' fmAP403's production batches: 確認 saves, date, query, batch delete, clear, the MILK production type, logs.
 Public Class BatchTests
     Private Const Menu As String = "INSERT INTO MENUTYPE (TypeNo, TypeName) VALUES (1, '麵包'), (201, '禮盒'), (901, '生產區')"
     Private Const Items As String = "INSERT INTO MENUITEM (TypeNo, ItemNo, ItemName, Price1) VALUES (1, 1, '吐司', 35), (1, 2, '菠蘿', 25), (901, 1, '麵團', 10)"
     Private ReadOnly msToday As String = "P" & Format(Date.Today, "yyMMdd") & "-"
 
-    ' A batch of today on file: P..-01 with 吐司 x1 and 菠蘿 x2 (price cap pc, remark rm).
-    Private Function Batch(ByVal no As String, Optional ByVal pc As String = "", Optional ByVal rm As String = "") As String
+    ' A batch of today on file: P..-<no> with 吐司 x1 and 菠蘿 x2, each line with the given price cap and remark.
+    Private Function Batch(ByVal no As String, Optional ByVal priceCap As String = "", Optional ByVal remark As String = "") As String
         Return "INSERT INTO PRODH (OPDate, ProdID, ProdTime) VALUES (CURRENT_DATE, '" & msToday & no & "', '08:00');" &
                "INSERT INTO PRODI (OPDate, ProdID, ProdTime, ListNo, TypeNo, ItemName, Price, Qty, Amt, PriceCap, Remark) VALUES " &
-               "(CURRENT_DATE, '" & msToday & no & "', '08:00', 1, 1, '吐司', 35, 1, 35, '" & pc & "', '" & rm & "')," &
-               "(CURRENT_DATE, '" & msToday & no & "', '08:00', 2, 1, '菠蘿', 25, 2, 50, '" & pc & "', '" & rm & "')"
+               "(CURRENT_DATE, '" & msToday & no & "', '08:00', 1, 1, '吐司', 35, 1, 35, '" & priceCap & "', '" & remark & "')," &
+               "(CURRENT_DATE, '" & msToday & no & "', '08:00', 2, 1, '菠蘿', 25, 2, 50, '" & priceCap & "', '" & remark & "')"
     End Function
 
-    Private Shared Function Q(ByVal sql As String) As String()
+    Private Shared Function QueryRows(ByVal sql As String) As String()
         Dim rs As FitsRS = FitsDB.goFC.Execute(sql)
         Dim l As New List(Of String)
         Do Until rs.EOF
@@ -61,9 +61,9 @@ Public Class BatchTests
             Assert.Equal(1, f.fgTmp.Rows)
             TestApp.Press(f.pnlMenuItem, "菠蘿")
             f.CmdOK.PerformClick()
-            Assert.Equal({msToday & "01|admin|01|S01", msToday & "02|admin|01|S01"}, Q("SELECT ProdID, UserID, POSID, StoreID FROM PRODH ORDER BY ProdID"))
-            Assert.Equal({msToday & "01|1|吐司|35|1|35", msToday & "02|1|菠蘿|25|1|25"}, Q("SELECT ProdID, ListNo, ItemName, Price, Qty, Amt FROM PRODI ORDER BY ProdID"))
-            Assert.Equal({"新增生產記錄明細:" & msToday & "01", "新增生產記錄明細:" & msToday & "02"}, Q("SELECT LogMsg FROM APLOG ORDER BY RNo"))
+            Assert.Equal({msToday & "01|admin|01|S01", msToday & "02|admin|01|S01"}, QueryRows("SELECT ProdID, UserID, POSID, StoreID FROM PRODH ORDER BY ProdID"))
+            Assert.Equal({msToday & "01|1|吐司|35|1|35", msToday & "02|1|菠蘿|25|1|25"}, QueryRows("SELECT ProdID, ListNo, ItemName, Price, Qty, Amt FROM PRODI ORDER BY ProdID"))
+            Assert.Equal({"新增生產記錄明細:" & msToday & "01", "新增生產記錄明細:" & msToday & "02"}, QueryRows("SELECT LogMsg FROM APLOG ORDER BY RNo"))
         Finally
             f.Close()
         End Try
@@ -78,8 +78,8 @@ Public Class BatchTests
             f.fgTmp(1, 4) = 34
             f.CmdOK.PerformClick()
             Assert.Equal("生產批次:" & msToday & "01/金額錯誤-品項:吐司", f.lblMsg.Text)
-            Assert.Empty(Q("SELECT * FROM PRODI"))
-            Assert.Empty(Q("SELECT * FROM PRODH"))
+            Assert.Empty(QueryRows("SELECT * FROM PRODI"))
+            Assert.Empty(QueryRows("SELECT * FROM PRODH"))
             Assert.Equal(2, f.fgTmp.Rows)
         Finally
             f.Close()
@@ -98,7 +98,7 @@ Public Class BatchTests
             Sure(True)
             f.CmdOK.PerformClick()
             Assert.Equal("生產批次:" & msToday & "01/金額錯誤-品項:菠蘿", f.lblMsg.Text)
-            Assert.Equal({"1|吐司|1", "2|菠蘿|2"}, Q("SELECT ListNo, ItemName, Qty FROM PRODI ORDER BY ListNo"))
+            Assert.Equal({"1|吐司|1", "2|菠蘿|2"}, QueryRows("SELECT ListNo, ItemName, Qty FROM PRODI ORDER BY ListNo"))
         Finally
             f.Close()
         End Try
@@ -113,7 +113,7 @@ Public Class BatchTests
         Try
             TestApp.Press(f.pnlMenuItem, "早餐組")
             f.CmdOK.PerformClick()
-            Assert.Equal({"早餐組|1|80", "火腿|2|40", "奶茶|1|30"}, Q("SELECT ItemName, Qty, Amt FROM PRODI ORDER BY ListNo"))
+            Assert.Equal({"早餐組|1|80", "火腿|2|40", "奶茶|1|30"}, QueryRows("SELECT ItemName, Qty, Amt FROM PRODI ORDER BY ListNo"))
         Finally
             f.Close()
         End Try
@@ -132,7 +132,7 @@ Public Class BatchTests
                                               End Sub)
             f.cmdQty.PerformClick()
             f.CmdOK.PerformClick()
-            Assert.Equal({"吐司|1.5|52.5"}, Q("SELECT ItemName, Qty, Amt FROM PRODI"))
+            Assert.Equal({"吐司|1.5|52.5"}, QueryRows("SELECT ItemName, Qty, Amt FROM PRODI"))
         Finally
             f.Close()
         End Try
@@ -149,9 +149,9 @@ Public Class BatchTests
             TestApp.Press(f.pnlMenuItem, "吐司")
             Sure(True)
             f.CmdOK.PerformClick()
-            Assert.Equal({"1|吐司|1", "2|菠蘿|2", "3|吐司|1"}, Q("SELECT ListNo, ItemName, Qty FROM PRODI WHERE ProdID = '" & msToday & "01' ORDER BY ListNo"))
-            Assert.Single(Q("SELECT * FROM PRODH"))
-            Assert.Empty(Q("SELECT * FROM xxNO"))
+            Assert.Equal({"1|吐司|1", "2|菠蘿|2", "3|吐司|1"}, QueryRows("SELECT ListNo, ItemName, Qty FROM PRODI WHERE ProdID = '" & msToday & "01' ORDER BY ListNo"))
+            Assert.Single(QueryRows("SELECT * FROM PRODH"))
+            Assert.Empty(QueryRows("SELECT * FROM xxNO"))
         Finally
             f.Close()
         End Try
@@ -171,7 +171,7 @@ Public Class BatchTests
             Assert.Equal(1, f.fgTmp.Rows)
             TestApp.Press(f.pnlMenuItem, "菠蘿")
             f.CmdOK.PerformClick()
-            Assert.Equal({"2025/01/05|P250105-01|菠蘿"}, Q("SELECT i.OPDate, i.ProdID, ItemName FROM PRODI i JOIN PRODH h ON h.ProdID = i.ProdID AND h.OPDate = i.OPDate"))
+            Assert.Equal({"2025/01/05|P250105-01|菠蘿"}, QueryRows("SELECT i.OPDate, i.ProdID, ItemName FROM PRODI i JOIN PRODH h ON h.ProdID = i.ProdID AND h.OPDate = i.OPDate"))
         Finally
             f.Close()
         End Try
@@ -186,9 +186,9 @@ Public Class BatchTests
             f.cmdQuery.PerformClick()
             Sure(True)
             f.cmdReturn.PerformClick()
-            Assert.Empty(Q("SELECT * FROM PRODI"))
-            Assert.Single(Q("SELECT * FROM PRODH"))
-            Assert.Equal({"刪除生產資料:" & msToday & "01"}, Q("SELECT LogMsg FROM APLOG"))
+            Assert.Empty(QueryRows("SELECT * FROM PRODI"))
+            Assert.Single(QueryRows("SELECT * FROM PRODH"))
+            Assert.Equal({"刪除生產資料:" & msToday & "01"}, QueryRows("SELECT LogMsg FROM APLOG"))
             Assert.Equal(1, f.fgTmp.Rows)
         Finally
             f.Close()
@@ -207,7 +207,7 @@ Public Class BatchTests
             Assert.Equal("請先用查詢選出要取消的批次", f.lblMsg.Text)
             f.cmdClear.PerformClick()
             Assert.Equal(1, f.fgTmp.Rows)
-            Assert.Empty(Q("SELECT * FROM PRODH"))
+            Assert.Empty(QueryRows("SELECT * FROM PRODH"))
         Finally
             f.Close()
         End Try
@@ -223,7 +223,7 @@ Public Class BatchTests
             Assert.Equal({"生產區"}, TestApp.Captions(f.pnlMenuType))
             TestApp.Press(f.pnlMenuItem, "麵團")
             f.CmdOK.PerformClick()
-            Assert.Equal({"麵團|生產|1|"}, Q("SELECT ItemName, PriceCap, PriceType, Remark FROM PRODI"))
+            Assert.Equal({"麵團|生產|1|"}, QueryRows("SELECT ItemName, PriceCap, PriceType, Remark FROM PRODI"))
             Assert.Equal("輸入類型", f.cmdProdType.Text)
         Finally
             f.Close()
@@ -247,7 +247,7 @@ Public Class BatchTests
             Assert.Equal({"麵包"}, TestApp.Captions(f.pnlMenuType))
             TestApp.Press(f.pnlMenuItem, "吐司")
             f.CmdOK.PerformClick()
-            Assert.Equal({"吐司|轉出|3|板橋店"}, Q("SELECT ItemName, PriceCap, PriceType, Remark FROM PRODI"))
+            Assert.Equal({"吐司|轉出|3|板橋店"}, QueryRows("SELECT ItemName, PriceCap, PriceType, Remark FROM PRODI"))
         Finally
             f.Close()
         End Try

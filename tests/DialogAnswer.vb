@@ -1,4 +1,4 @@
-' Test helper: answers the modal dialogs a job opens. Arm the answers before the job runs, in the
+' Test helper: answers the modal dialogs an action opens. Arm the answers before the action runs, in the
 ' order the dialogs open; one timer ticking in the dialogs' modal loops runs each answer once, on
 ' the first visible form of its type, e.g. Answer(Of frmSure)(Sub(f) f.cmdYes.PerformClick()).
 Public Module DialogAnswer

@@ -41,7 +41,7 @@ Public Class MenuTests
                                          End Sub)
     End Sub
 
-    ' Job 1: categories fill 6 rows of 6 buttons, the last one runs on with 下一頁; a remark &H... colours it.
+    ' Categories fill 6 rows of 6 buttons, the last one runs on with 下一頁; a remark &H... colours it.
     <Fact>
     Public Sub CategoryButtonsRunOnToNextPage()
         Dim f = Start("", "INSERT INTO MENUTYPE (TypeNo, TypeName, Remark) SELECT g, 'T' || g, CASE WHEN g = 2 THEN '&H0000FF' ELSE '' END FROM generate_series(1, 37) g")
@@ -59,7 +59,7 @@ Public Class MenuTests
         End Try
     End Sub
 
-    ' Job 1: a category's items sit on buttons by ItemNo, 30 to a page, with next and previous page.
+    ' A category's items sit on buttons by ItemNo, 30 to a page, with next and previous page.
     <Fact>
     Public Sub ItemsShowByItemNoOnPagesOf30()
         Dim f = Start("", "INSERT INTO MENUTYPE (TypeNo, TypeName) VALUES (1, '麵包')",
@@ -90,7 +90,7 @@ Public Class MenuTests
         End Try
     End Sub
 
-    ' Job 2: an item button adds a line at price 1, quantity 1; the category discount goes into its
+    ' An item button adds a line at price 1, quantity 1; the category discount goes into its
     ' prices 1-3 and the line's price and amount.
     <Fact>
     Public Sub ItemButtonAddsLineWithCategoryDiscount()
@@ -179,7 +179,7 @@ Public Class MenuTests
         End Try
     End Sub
 
-    ' Job 3: +1 and the number pad set the selected line's quantity and amount, and the total.
+    ' +1 and the number pad set the selected line's quantity and amount, and the total.
     <Fact>
     Public Sub QuantityButtonsRecomputeLineAndTotal()
         Dim f = StartWithLine()
@@ -211,7 +211,7 @@ Public Class MenuTests
         End Try
     End Sub
 
-    ' Job 4: each in/out button sets the line's type; 轉入 and 轉出 put the picked store in the note.
+    ' Each in/out button sets the line's type; 轉入 and 轉出 put the picked store in the note.
     <Fact>
     Public Sub InOutButtonsSetLineType()
         Dim f = StartWithLine(Stores)
@@ -266,7 +266,7 @@ Public Class MenuTests
         End Try
     End Sub
 
-    ' Job 5: 備註 on a 生產 line takes a typed note.
+    ' 備註 on a 生產 line takes a typed note.
     <Fact>
     Public Sub NoteButtonTakesTypedNote()
         Dim f = StartWithLine()
@@ -297,7 +297,7 @@ Public Class MenuTests
         End Try
     End Sub
 
-    ' Job 6: 組合 marks the line and inserts its components (hidden) under it. The designer hides the button.
+    ' 組合 marks the line and inserts its components (hidden) under it. The designer hides the button.
     <Fact>
     Public Sub PackInsertsComponentLines()
         Dim f = StartWithLine(Bundle)
@@ -353,7 +353,7 @@ Public Class MenuTests
         End Try
     End Sub
 
-    ' Job 7: 訂單入庫 picks an order and adds its lines, the line remark as note.
+    ' 訂單入庫 picks an order and adds its lines, the line remark as note.
     <Fact>
     Public Sub ImportOrderAddsItsLines()
         Dim f = Start("", "INSERT INTO MENUTYPE (TypeNo, TypeName) VALUES (1, '麵包')",

@@ -175,17 +175,17 @@ Namespace AxVSPrinter8Lib
                             Optional ByVal HeaderShade As Object = Nothing, Optional ByVal BodyShade As Object = Nothing, _
                             Optional ByVal Append As Boolean = False)
             If Not mOpen Then StartDoc()
-            Dim cs = TableSep(0), rs = TableSep(1)
-            Dim specs = Format.TrimEnd(rs).Split(cs)
+            Dim cellSep = TableSep(0), rowSep = TableSep(1)
+            Dim specs = Format.TrimEnd(rowSep).Split(cellSep)
             Dim rows As New List(Of String)
-            If Header <> "" And Not Append Then rows.AddRange(Header.TrimEnd(rs).Split(rs))
-            If Body <> "" Then rows.AddRange(Body.TrimEnd(rs).Split(rs))
+            If Header <> "" And Not Append Then rows.AddRange(Header.TrimEnd(rowSep).Split(rowSep))
+            If Body <> "" Then rows.AddRange(Body.TrimEnd(rowSep).Split(rowSep))
             Dim total As Double = 0
             For Each sp In specs
                 total += Val(sp.TrimStart("<"c, "^"c, ">"c))
             Next
             For Each row In rows
-                Dim cells = row.Split(cs)
+                Dim cells = row.Split(cellSep)
                 Dim lines As New List(Of List(Of String))
                 Dim n = 1
                 For j = 0 To specs.Length - 1
