@@ -9,9 +9,9 @@ Partial Public Class fmAP403
     ''' psStoreID is set to "" and the result stays False.
     ''' </summary>
     Private Function GetStoreID(ByRef psStoreID As String) As Boolean
-        'select Prod. Storeï¼ˆxxCODE.CodeType='StoreID'ï¼‰
+        'select Prod. Store（xxCODE.CodeType='StoreID'）
         On Error GoTo ErrHand
-        Dim lsSQL As String, lsTmp As String = "", lsRetID As String = ""
+        Dim lsTmp As String = "", lsRetID As String = ""
         GetStoreID = False
         vSQL = "SELECT Code, Dscp FROM xxCODE"
         vSQL &= " WHERE CodeType = 'StoreID'"
@@ -118,7 +118,6 @@ ErrHand:
 
     Private Sub ClearWorkData()
         On Error GoTo ErrHand
-        Dim lsTmp As String = "", lsMsg As String = ""
         ' The production date always resets to the operating date, discarding any date picked for
         ' earlier work.
         mvProdDate = gOPDate

@@ -8,12 +8,8 @@ Partial Public Class fmAP403
     Private Sub AddOrderTmp(ByVal piTypeNo As Integer, ByVal psItemName As String)
         On Error GoTo ErrHand
         Dim xRS As FitsRS
-        Dim itemname As String
-        Dim opencode As String
         Dim discount As Integer
         Dim vMsg As String = ""
-        Dim sSQL As String
-        Dim vRemark As String = ""
         Dim pItem As OrderItem
 
         pItem = New OrderItem
@@ -29,8 +25,6 @@ Partial Public Class fmAP403
             frmSure.ShowMsg(vMsg, "", True)
             Exit Sub
         End If
-        itemname = xRS!ItemName
-        opencode = UCase(xRS!OpenCode)
         discount = Val(xRS!Discount)
         pItem.ItemName = xRS("ItemName")
         pItem.TypeNo = xRS("TypeNo")
@@ -55,10 +49,6 @@ Partial Public Class fmAP403
         pItem.Qty = 1      '--數量先設定為1
         pItem.Amt = pItem.Price  '--金額 ,單價*數量
 
-
-        If itemname <> "" Then
-
-        End If
 
         ' A leading "-" in KPType exempts the item from the category discount. The dash is
         ' stripped before the value is stored.
@@ -138,21 +128,19 @@ Partial Public Class fmAP403
                                     pitem1.Qty = pItem.Qty * ValFS(pitem1.ItemType)
                                 Case "50"
                                     pitem1.Qty = pItem.Qty * ValFS(pitem1.ItemType)
-                                ' QA..QF reuse the grid column constants as multipliers, which
-                                ' gives 10 through 15. Renumbering those columns changes these
-                                ' quantities.
+                                ' QA..QF multiply by 10 through 15.
                                 Case "QA"
-                                    pitem1.Qty = pItem.Qty * FGTMP_ItemNote
+                                    pitem1.Qty = pItem.Qty * 10
                                 Case "QB"
-                                    pitem1.Qty = pItem.Qty * FGTMP_DelMark
+                                    pitem1.Qty = pItem.Qty * 11
                                 Case "QC"
-                                    pitem1.Qty = pItem.Qty * FGTMP_Remark
+                                    pitem1.Qty = pItem.Qty * 12
                                 Case "QD"
-                                    pitem1.Qty = pItem.Qty * FGTMP_AvailQty
+                                    pitem1.Qty = pItem.Qty * 13
                                 Case "QE"
-                                    pitem1.Qty = pItem.Qty * Fgtmp_ItemCode
+                                    pitem1.Qty = pItem.Qty * 14
                                 Case "QF"
-                                    pitem1.Qty = pItem.Qty * Fgtmp_CtrlFlag
+                                    pitem1.Qty = pItem.Qty * 15
                                 ' A quantity of 0 means the component gets no row at all (see the
                                 ' check below).
                                 Case "Q0"
@@ -168,9 +156,9 @@ Partial Public Class fmAP403
                                 AddFgTmp(pitem1)
                                 Me.fgTmp.Row = Me.fgTmp.Rows - 1
                                 ' RowData keeps the component quantity per combo line. Only
-                                ' component rows get alignment 7 on the name column.
+                                ' component rows get right-centre alignment on the name column.
                                 Me.fgTmp.RowData(Me.fgTmp.Rows - 1) = pitem1.Qty
-                                Me.fgTmp.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, Me.fgTmp.Rows - 1, 1) = 7
+                                Me.fgTmp.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, Me.fgTmp.Rows - 1, FGTMP_ItemName) = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
                             End If
                             xRS.MoveNext()
                         Loop
@@ -247,22 +235,22 @@ ErrHand:
         Dim vTypeRowMaxCount As Integer = 5
         Dim xRS As FitsRS
         Dim icountType As Integer
-        Dim vRemark As String
+        Dim vMenuID As String
         Dim sSQL As String
         sSQL = "Select Count(*) as TypeCount From MenuType"
-        vRemark = ""
+        vMenuID = ""
         ' A MenuID parameter limits the categories to those with an empty remark or one containing
         ' it in upper case.
-        If goFC.GetParamValue("MenuID", vRemark) = False Then
-            vRemark = ""
+        If goFC.GetParamValue("MenuID", vMenuID) = False Then
+            vMenuID = ""
         Else
-            vRemark = UCase(Trim(vRemark))
+            vMenuID = UCase(Trim(vMenuID))
         End If
         sSQL = "SELECT Count(TypeName) as CountType FROM MENUTYPE"
         sSQL = sSQL & " WHERE TypeNo < 900 "
         sSQL = sSQL & " and remark <> 'X' "
-        If vRemark <> "" Then
-            sSQL = sSQL & " and ( remark = '' or remark like " & QuotStr("%" & vRemark & "%", False) & " ) "
+        If vMenuID <> "" Then
+            sSQL = sSQL & " and ( remark = '' or remark like " & QuotStr("%" & vMenuID & "%", False) & " ) "
         End If
 
         xRS = goFC.Execute(sSQL, 0)
@@ -353,12 +341,10 @@ ErrHand:
     Private Sub cmdMenuType_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdMenuType.Click
         On Error GoTo ErrHand
         Dim xButton As Button = TryCast(sender, Button)
-        Dim vItemText As String
 
         ' The button Tag holds the category number; miTypeNo is overwritten even by the next-page
         ' button.
         miTypeNo = Val(xButton.Tag)
-        vItemText = xButton.Text
         msTypeName = xButton.Text
         If xButton.Text = _T("下一頁", "") Then
             DispMENUTYPE(miTypeNo)

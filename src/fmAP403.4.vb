@@ -12,7 +12,6 @@ Partial Public Class fmAP403
 	Dim mItemButtonList As New List(Of System.Windows.Forms.Button)
 	Dim miTypeNo As Integer = 0
 	Dim msTypeName As String = ""
-	Dim msInCode As String = ""
 
 	Private Sub cmdPrevPage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrevPage.Click
 		' ErrorProc handles any error, then Resume Next carries on at the statement after the one
@@ -59,31 +58,30 @@ ErrorHandler: 'ERROR HANDLER
         pnlMenu.Left = 1
 
         If Not (GetParamValue("MenuTypeFontSize", mvMenuTypeFontSize, Nothing)) Then
-            ' The column constants act as plain numbers here: FGTMP_Remark is 12 and FGTMP_Price3
-            ' is 18. A type font size outside 7 to 18 falls back to 12.
-            mvMenuTypeFontSize = FGTMP_Remark
+            ' A type font size outside 7 to 18 falls back to 12.
+            mvMenuTypeFontSize = 12
         Else
             mvMenuTypeFontSize = Val(mvMenuTypeFontSize)
         End If
-        If (mvMenuTypeFontSize > FGTMP_Price3 Or mvMenuTypeFontSize < 7) Then mvMenuTypeFontSize = FGTMP_Remark
+        If (mvMenuTypeFontSize > 18 Or mvMenuTypeFontSize < 7) Then mvMenuTypeFontSize = 12
         If Not (GetParamValue("MenuItemFontSize", mvMenuItemFontSize, Nothing)) Then
-            mvMenuItemFontSize = FGTMP_DelMark '11
+            mvMenuItemFontSize = 11
         Else
             mvMenuItemFontSize = Val(mvMenuItemFontSize)
         End If
-        ' The same 7 to 18 range applies to item buttons, falling back to 11 (FGTMP_DelMark).
-        If (mvMenuItemFontSize > FGTMP_Price3 Or mvMenuItemFontSize < 7) Then mvMenuItemFontSize = FGTMP_DelMark
+        ' The same 7 to 18 range applies to item buttons, falling back to 11.
+        If (mvMenuItemFontSize > 18 Or mvMenuItemFontSize < 7) Then mvMenuItemFontSize = 11
         '2. Resize Menu
-        Dim viButtonNo As Integer
-        viButtonNo = SetTypeRow()
+        Dim viTypeRows As Integer
+        viTypeRows = SetTypeRow()
         ' Fewer rows get taller buttons. For example, 3 rows give 165, 4 rows give 200 and 6 rows
         ' give 270.
-        If (viButtonNo < 4) Then
-            pnlMenuType.Height = viButtonNo * 55
-        ElseIf (viButtonNo < 5) Then
-            pnlMenuType.Height = viButtonNo * 50
+        If (viTypeRows < 4) Then
+            pnlMenuType.Height = viTypeRows * 55
+        ElseIf (viTypeRows < 5) Then
+            pnlMenuType.Height = viTypeRows * 50
         Else
-            pnlMenuType.Height = viButtonNo * 45
+            pnlMenuType.Height = viTypeRows * 45
         End If
 
         pnlFunc.Top = pnlMenuType.Height + 3
@@ -91,7 +89,7 @@ ErrorHandler: 'ERROR HANDLER
         pnlMenuItem.Left = pnlFunc.Left
         ' The item panel takes what is left of 575. With 6 type rows that is 575 - 270 = 305.
         pnlMenuItem.Height = 670 - pnlMenuType.Height - 95
-		AddButtonToPanel(pnlMenuType, viButtonNo, 6, mTypeButtonList)
+		AddButtonToPanel(pnlMenuType, viTypeRows, 6, mTypeButtonList)
 		' 5 rows by 6 columns gives 30 buttons, which matches the 30 items per page in
 		' DispItemByNo.
 		AddButtonToPanel(pnlMenuItem, 5, 6, mItemButtonList)
@@ -102,22 +100,22 @@ ErrorHandler: 'ERROR HANDLER
             .Cols = 23
             .Rows = 1
             .FontSize = 13
-            .Item(0, 1) = _T("品名", "")
-            .Item(0, 2) = _T("價別", "")
-            .Item(0, 3) = _T("數", "")
-            .Item(0, 4) = _T("金額", "")
+            .Item(0, FGTMP_ItemName) = _T("品名", "")
+            .Item(0, FGTMP_PriceCap) = _T("價別", "")
+            .Item(0, FGTMP_Qty) = _T("數", "")
+            .Item(0, FGTMP_Amt) = _T("金額", "")
             .Item(0, FGTMP_ItemNote) = _T("口味", "")
-            .ColHidden(8) = True
-            .ColHidden(5) = True
-            .ColHidden(6) = True
-            .ColHidden(7) = True
-            .ColHidden(9) = True
+            .ColHidden(FGTMP_TypeNo) = True
+            .ColHidden(FGTMP_Price) = True
+            .ColHidden(FGTMP_PriceType) = True
+            .ColHidden(FGTMP_ItemType) = True
+            .ColHidden(FGTMP_KPType) = True
             .ColHidden(FGTMP_DelMark) = True
             .ColHidden(FGTMP_Remark) = True
             .ColHidden(FGTMP_AvailQty) = True
             .ColHidden(Fgtmp_ItemCode) = True
             .ColHidden(Fgtmp_CtrlFlag) = True
-            .ColHidden(16) = True
+            .ColHidden(FGTMP_Price1) = True
             .ColHidden(FGTMP_Price1Cap) = True
             .ColHidden(FGTMP_Price2) = True
             .ColHidden(FGTMP_Price2Cap) = True
@@ -125,11 +123,11 @@ ErrorHandler: 'ERROR HANDLER
             .ColHidden(FGTMP_Price3Cap) = True
             .ColHidden(FGTMP_RNo) = True
 
-            .ColWidth(0) = 24
-            .ColWidth(1) = 180
-            .ColWidth(2) = 43
-            .ColWidth(3) = 36
-            .ColWidth(4) = 60
+            .ColWidth(FGTMP_ListNo) = 24
+            .ColWidth(FGTMP_ItemName) = 180
+            .ColWidth(FGTMP_PriceCap) = 43
+            .ColWidth(FGTMP_Qty) = 36
+            .ColWidth(FGTMP_Amt) = 60
             .ColWidth(FGTMP_ItemNote) = 180
 
         End With
@@ -175,7 +173,6 @@ ErrorHandler: 'ERROR HANDLER
 	Private Sub lblDate_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDate.DoubleClick
         On Error GoTo ErrorHandler
         Dim vsMsg As String = ""
-        Dim vsFile As String = ""
         If FileExists(gLOGFile) Then
             Call OpenTxtFile(gLOGFile)
         Else
@@ -193,7 +190,6 @@ ErrorHandler: 'ERROR HANDLER
 	Private Sub lblMode_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblMode.DoubleClick
         On Error GoTo ErrorHandler
         Dim vsMsg As String = ""
-        Dim vsFile As String = ""
         If FileExists(gERRFile) Then
             Call OpenTxtFile(gERRFile)
         Else
@@ -219,9 +215,9 @@ ErrorHandler: 'ERROR HANDLER
 		For i As Integer = 1 To fgTmp.Rows - 1
 			' Column 0 is renumbered 1, 2, 3 and so on while totalling, so row numbers stay in
 			' order after rows change.
-			fgTmp(i, 0) = i
-			vdFMoney = vdFMoney + ValFS(fgTmp(i, 4))
-			vdFQty = vdFQty + ValFS(fgTmp(i, 3))
+			fgTmp(i, FGTMP_ListNo) = i
+			vdFMoney = vdFMoney + ValFS(fgTmp(i, FGTMP_Amt))
+			vdFQty = vdFQty + ValFS(fgTmp(i, FGTMP_Qty))
 		Next i
 		' When the total quantity is zero or less, the label is cleared as for an empty list.
 		If (vdFQty > 0) Then
@@ -242,7 +238,7 @@ ErrorHandler: 'ERROR HANDLER
         Dim viTypeMax As Integer = mTypeButtonList.Count
         Dim viTypeCnt As Integer
         Dim vRs As FitsRS
-        Dim viTypeNo As Integer
+        Dim viTypeIdx As Integer
         Dim i As Integer
         Dim vsMenuID As String = ""
         If Not (FitsDB.goFC.GetParamValue("MenuID", vsMenuID)) Then
@@ -301,17 +297,17 @@ ErrorHandler: 'ERROR HANDLER
 			If (psTypeNo <> "") Then vSQL = vSQL & " and TypeNo >= " & psTypeNo
             vSQL = vSQL & " ORDER By TypeNo"
             vRs = FitsDB.goFC.Execute(vSQL, 0)
-            viTypeNo = -1
+            viTypeIdx = -1
             Do While Not (vRs.EOF)
-                viTypeNo = viTypeNo + 1
-                If (viTypeNo >= viTypeCnt) Then Exit Do
+                viTypeIdx = viTypeIdx + 1
+                If (viTypeIdx >= viTypeCnt) Then Exit Do
                 Dim vButton As System.Windows.Forms.Button
                 Dim vBackColor
-                vButton = mTypeButtonList.Item(viTypeNo)
+                vButton = mTypeButtonList.Item(viTypeIdx)
                 vButton.Visible = True
                 ' On the last button, when more types exist than buttons, this record's type gets
                 ' a next page button instead of its own. Its TypeNo is kept in the Tag.
-                If (viTypeNo = viTypeMax - 1) Then
+                If (viTypeIdx = viTypeMax - 1) Then
                     If (viTypeCnt > viTypeMax) Then
                         vButton.Tag = vRs("TypeNo")
                         vButton.Text = _T("下一頁", "")
@@ -328,7 +324,7 @@ ErrorHandler: 'ERROR HANDLER
                 End If
                 vRs.MoveNext()
             Loop
-            For i = viTypeNo + 1 To mTypeButtonList.Count - 1
+            For i = viTypeIdx + 1 To mTypeButtonList.Count - 1
                 Dim vButton As System.Windows.Forms.Button
                 vButton = mTypeButtonList.Item(i)
                 ' When listing from a start type, the last button keeps a next page caption with
@@ -362,7 +358,7 @@ ErrorHandler: 'ERROR HANDLER
 
     Private Sub DispItemByNo(ByVal psTypeNo As String, ByVal psColor As String, ByVal piPage As Integer)
         On Error GoTo ErrorHandler
-        Dim i, vlRNo, viPageFromItemNo, viPageEndItemNo As Integer
+        Dim i, viPageFromItemNo, viPageEndItemNo As Integer
         Dim viItemNo As Integer
         Dim viItemMax As Integer = mItemButtonList.Count
         ' Each page covers 30 item numbers, one per button in the 5 by 6 item panel. For example,
@@ -433,9 +429,7 @@ ErrorHandler: 'ERROR HANDLER
 	End Sub
 
 	Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-		Dim vmsTime As String
-		vmsTime = Format(Now(), "HH:mm:ss")
-		lblMode.Text = vmsTime
+		lblMode.Text = Format(Now(), "HH:mm:ss")
 	End Sub
 
 	Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
@@ -456,8 +450,6 @@ ErrorHandler: 'ERROR HANDLER
 
 	Private Sub lblTitle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblTitle.Click
 		On Error GoTo ErrorHandler
-		Dim vsMsg As String = ""
-		Dim vsFile As String = ""
 		Dim vdMny As Decimal
 		Dim vsMny As String
 		vdMny = 9.9
@@ -477,9 +469,7 @@ ErrorHandler: 'ERROR HANDLER
 
 	Private Sub cmdPrice2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrice2.Click
 		On Error GoTo ErrorHandler
-		Dim vsUnitPrice As String = ""
 		Dim vsStoreID As String
-		Dim vsMny As String = ""
 		vsStoreID = ""
 		Call SetItemPrice("Price2")
 		If (GetStoreID(vsStoreID)) Then

@@ -7,13 +7,12 @@ Imports C1.Win.C1Sizer
 Partial Public Class fmAP403
     Inherits System.Windows.Forms.Form
 
-    Private Const FGTMP_ItemNote As Integer = 10
     Private Sub CmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdOK.Click
-        Dim mvIndex, mvNoByDate, mvFgRow, mvCustom2 As Object
+        Dim mvIndex, mvNoType, mvFgRow, mvCustom2 As Object
         Dim mvMsg, mvNo As String
         Dim mrProdH As PRODH
         Dim mrProdI As PRODI
-        Dim mvProdDateC, mvProdIDC, mvProdTimeC, mvAddProdI As Object
+        Dim mvProdDateC, mvProdIDC, mvProdTimeC As Object
 
         On Error GoTo ErrHandle
         mvMsg = ""
@@ -38,8 +37,8 @@ Partial Public Class fmAP403
             Dim mvTypeNo As Integer
             Dim msItemName As String
             For lvRow1 = 1 To fgTmp.Rows - 1
-                mvTypeNo = ValFS(fgTmp(lvRow1, 8))  'Type
-                msItemName = fgTmp(lvRow1, 1)
+                mvTypeNo = ValFS(fgTmp(lvRow1, FGTMP_TypeNo))  'Type
+                msItemName = fgTmp(lvRow1, FGTMP_ItemName)
                 ' Under production, every row must have a type number of 900 or more, or nothing
                 ' is saved.
                 If msProdType = "生產" Then
@@ -71,7 +70,7 @@ Partial Public Class fmAP403
         Me.Enabled = False
         Me.Cursor = Cursors.WaitCursor
 
-        mvNoByDate = "PROD"
+        mvNoType = "PROD"
         ' An empty Tag means a new batch, which gets a new number and a header; a queried batch
         ' keeps its ID.
         If cmdProdID.Tag = "" Then
@@ -80,7 +79,7 @@ Partial Public Class fmAP403
             End If
             mvCustom2 = FormatFS(mvProdDate, "yyyyMMdd")
             '取自動編號
-            If FitsDB.goFC.GetNextXXNo(mvNoByDate, mvCustom2, mvIndex, mvNo) = False Then
+            If FitsDB.goFC.GetNextXXNo(mvNoType, mvCustom2, mvIndex, mvNo) = False Then
                 mvMsg = bmBase._T("自動編號程序錯誤", "")
                 DisplblMsg(lblMsg, mvMsg, 0)
                 GoTo EndProc
@@ -114,7 +113,6 @@ Partial Public Class fmAP403
             DelProdID(mvProdIDC)
         End If
         '逐項寫入狀化檔
-        mvAddProdI = True
         ' Rows are written one at a time with nothing here undoing earlier rows, so a stop partway
         ' through leaves the rows before it saved.
         For mvFgRow = 1 To fgTmp.Rows - 1
@@ -124,13 +122,13 @@ Partial Public Class fmAP403
             mrProdI.POSID = gPOSID
             mrProdI.StoreID = gStoreID
             mrProdI.Remark = ""
-            mrProdI.TypeNo = ValFS(fgTmp(mvFgRow, 8))   '類別ID
-            mrProdI.ListNo = ValFS(fgTmp(mvFgRow, 0))   '順序號
-            mrProdI.ItemName = fgTmp(mvFgRow, 1)
-            mrProdI.ItemType = fgTmp(mvFgRow, 7)
-            mrProdI.Price = fgTmp(mvFgRow, 5)
-            mrProdI.Qty = fgTmp(mvFgRow, 3)
-            mrProdI.Amt = fgTmp(mvFgRow, 4)
+            mrProdI.TypeNo = ValFS(fgTmp(mvFgRow, FGTMP_TypeNo))   '類別ID
+            mrProdI.ListNo = ValFS(fgTmp(mvFgRow, FGTMP_ListNo))   '順序號
+            mrProdI.ItemName = fgTmp(mvFgRow, FGTMP_ItemName)
+            mrProdI.ItemType = fgTmp(mvFgRow, FGTMP_ItemType)
+            mrProdI.Price = fgTmp(mvFgRow, FGTMP_Price)
+            mrProdI.Qty = fgTmp(mvFgRow, FGTMP_Qty)
+            mrProdI.Amt = fgTmp(mvFgRow, FGTMP_Amt)
             If gvCustApp = "MILK" Then
                 If msProdType = "耗損" Then
                     mrProdI.PriceCap = "下架"
@@ -148,13 +146,13 @@ Partial Public Class fmAP403
                         Else
                             '輸入類型(原計算項PriceCap對應PriceType)
                             mrProdI.PriceCap = msProdType
-                            mrProdI.PriceType = fgTmp(mvFgRow, 6)
+                            mrProdI.PriceType = fgTmp(mvFgRow, FGTMP_PriceType)
                         End If
                     End If
                 End If
             Else
-                mrProdI.PriceCap = fgTmp(mvFgRow, 2)
-                mrProdI.PriceType = fgTmp(mvFgRow, 6)
+                mrProdI.PriceCap = fgTmp(mvFgRow, FGTMP_PriceCap)
+                mrProdI.PriceType = fgTmp(mvFgRow, FGTMP_PriceType)
             End If
             ' For MILK, every line gets the same store remark from msOutStore instead of the row's
             ' own note.
@@ -183,16 +181,12 @@ Partial Public Class fmAP403
             End If
 NextRow:
         Next mvFgRow
-        mvAddProdI = False
         mvMsg = bmBase._T("新增生產記錄明細", "") & ":" & mvProdIDC
         WriteAPLog("AP403", bmBase._T("生產資料輸入", ""), mvMsg, Nothing)
         '資料已寫入庫
         ClearWorkData()
         ' After a save, the next batch defaults back to the operating date.
-        If mvProdDate = gOPDate Then
-        Else
-            mvProdDate = gOPDate
-        End If
+        mvProdDate = gOPDate
 
         mvMsg = bmBase._T("生產批次", "") & ":" & mvProdIDC & bmBase._T("已寫入", "")
         DisplblMsg(lblMsg, mvMsg, 0)
@@ -220,11 +214,11 @@ ErrHandle:
     Private Function CheckProdAmt(ByVal psProdID As String) As Boolean
         Dim vLine As New PRODI
         For vRow As Integer = 1 To fgTmp.Rows - 1
-            vLine.Price = fgTmp(vRow, 5)
-            vLine.Qty = fgTmp(vRow, 3)
-            vLine.Amt = fgTmp(vRow, 4)
+            vLine.Price = fgTmp(vRow, FGTMP_Price)
+            vLine.Qty = fgTmp(vRow, FGTMP_Qty)
+            vLine.Amt = fgTmp(vRow, FGTMP_Amt)
             If ValFS(vLine.Qty) <> 0 And vLine.Price * vLine.Qty <> vLine.Amt Then
-                Dim vMsg As String = "生產批次:" & psProdID & "/金額錯誤-品項:" & fgTmp(vRow, 1)
+                Dim vMsg As String = "生產批次:" & psProdID & "/金額錯誤-品項:" & fgTmp(vRow, FGTMP_ItemName)
                 DisplblMsg(lblMsg, vMsg, 0)
                 WriteLog(vMsg)
                 Return False
@@ -234,10 +228,9 @@ ErrHandle:
     End Function
 
     Private Sub cmdProdID_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdProdID.Click
-        Dim mvLocate, mvMsg As String
+        Dim mvMsg As String
         Dim mvDate As Object
         On Error GoTo ErrHandle
-        mvLocate = ""
         mvMsg = ""
 
         ' MILK batches are always entered on the date already set; the date cannot be changed.
@@ -278,13 +271,12 @@ ErrHandle:
         Resume Next
     End Sub
     Private Sub cmdQuery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdQuery.Click
-        Dim mvMsg As String, mvLocate As String
+        Dim mvMsg As String
         Dim mvRs As FitsRS
         Dim mvIDByDay, mvProdTime As Object
         Dim mvPriceCap As Object
         On Error GoTo ErrHandle
         mvMsg = ""
-        mvLocate = ""
 
         ' Only batches with at least one saved line are listed, because batches are read from
         ' ProdI, and rows with zero Qty are never saved.
@@ -310,36 +302,36 @@ ErrHandle:
             mvRs = goFC.Execute(vSQL, 0)
 
             fgTmp.Rows = 1
-            Dim mvOutStore As Object
+            Dim mvRowCap As Object
             While mvRs.EOF = False
                 If gvCustApp = "MILK" Then
                     mvPriceCap = mvRs!PriceCap
                     msOutStore = mvRs!Remark
                     If mvRs!PriceCap = "下架" Then
-                        mvOutStore = "損耗"
+                        mvRowCap = "損耗"
                     Else
-                        mvOutStore = mvRs!PriceCap
+                        mvRowCap = mvRs!PriceCap
                     End If
                 Else
-                    mvOutStore = mvRs!PriceCap
+                    mvRowCap = mvRs!PriceCap
                 End If
                 '顯示資料
-                Dim mvCustType1 As Object
+                Dim mvRowText As Object
                 ' The column order here must match what CmdOK_Click reads: 0 ListNo, 1 ItemName, 2
                 ' PriceCap, 3 Qty, 4 Amt, 5 Price, 6 PriceType, 7 ItemType, 8 TypeNo, 10 Remark.
-                mvCustType1 = mvRs!ListNo & vbTab
-                mvCustType1 = mvCustType1 & mvRs!ItemName & vbTab
-                mvCustType1 = mvCustType1 & mvOutStore & vbTab
-                mvCustType1 = mvCustType1 & mvRs!Qty & vbTab
-                mvCustType1 = mvCustType1 & mvRs!Amt & vbTab
-                mvCustType1 = mvCustType1 & mvRs!Price & vbTab
-                mvCustType1 = mvCustType1 & mvRs!PriceType & vbTab
-                mvCustType1 = mvCustType1 & mvRs!ItemType & vbTab
-                mvCustType1 = mvCustType1 & mvRs!TypeNo & vbTab
-                mvCustType1 = mvCustType1 & "P" & vbTab
-                mvCustType1 = mvCustType1 & mvRs!Remark
+                mvRowText = mvRs!ListNo & vbTab
+                mvRowText = mvRowText & mvRs!ItemName & vbTab
+                mvRowText = mvRowText & mvRowCap & vbTab
+                mvRowText = mvRowText & mvRs!Qty & vbTab
+                mvRowText = mvRowText & mvRs!Amt & vbTab
+                mvRowText = mvRowText & mvRs!Price & vbTab
+                mvRowText = mvRowText & mvRs!PriceType & vbTab
+                mvRowText = mvRowText & mvRs!ItemType & vbTab
+                mvRowText = mvRowText & mvRs!TypeNo & vbTab
+                mvRowText = mvRowText & "P" & vbTab
+                mvRowText = mvRowText & mvRs!Remark
 
-                fgTmp.AddItem(mvCustType1)
+                fgTmp.AddItem(mvRowText)
                 fgTmp.Row = fgTmp.Rows - 1
                 ' Scrolls so the newest added row stays in view once the grid passes about six
                 ' rows.
@@ -432,10 +424,9 @@ ErrHandle:
     ''' Returns True unless an error is raised; deleting no rows still counts as success.
     ''' </summary>
     Private Function DelProdID(ByVal pvProdID As Object) As Boolean
-        Dim mvMsg, mvLocate As String
+        Dim mvMsg As String
         On Error GoTo ErrHandle
         mvMsg = ""
-        mvLocate = ""
         DelProdID = False
         'Delete ProdI
         vSQL = " Delete From ProdI"
@@ -457,10 +448,9 @@ ErrHandle:
         Exit Function
     End Function
     Private Sub cmdReturn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdReturn.Click
-        Dim mvMsg As String, mvLocate As String, mvProdID As Object
+        Dim mvMsg As String, mvProdID As Object
         On Error GoTo ErrHandle
         mvMsg = ""
-        mvLocate = ""
 
         If fgTmp.Row < 1 Then
             GoTo EndProc
@@ -492,10 +482,7 @@ ErrHandle:
         Resume Next
     End Sub
     Private Sub cmdClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClear.Click
-        Dim mvMsg As String, mvLocate As String
         On Error GoTo ErrHandle
-        mvMsg = ""
-        mvLocate = ""
 
         '清除本處理日期資料
         ClearWorkData()

@@ -5,7 +5,6 @@ Partial Public Class fmAP403
         On Error GoTo ErrHand
 
         Dim msgTitle As String = ""
-        Dim msgText As String = ""
         ' An empty setting means no slip printer is set up, and the default device is kept.
         Dim Dev = GetSetting("AP7", "KP", "CPrinter", "")
 
@@ -22,9 +21,8 @@ Partial Public Class fmAP403
         Cursor = System.Windows.Forms.Cursors.WaitCursor
 
         vsp.vsp.Preview = True
-        Dim tmpRow = 0
 
-        Dim aLine, cFmt, hLine, pItem, pQty, p0, p1, p2, pAmt
+        Dim aLine, cFmt, hLine, pItem, pQty, pPriceCap, pTotQty, pTotAmt, pAmt
 
         With vsp.vsp
             .MarginLeft = 200
@@ -59,25 +57,24 @@ Partial Public Class fmAP403
             ' header's empty third cell sits over column 2 of the grid.
             aLine = "<2000#^500#<550#700;"
             hLine = bmBase._T("項目名稱", "") & "#" & bmBase._T("數", "") & "##" & bmBase._T("備註", "") & ";"
-            cFmt = hLine
             .AddTable(aLine, "", hLine)
-            p1 = 0
-            p2 = 0
+            pTotQty = 0
+            pTotAmt = 0
             ' Row 0 is the fixed header row, so the data starts at row 1. An empty grid prints a
             ' header only, with totals of 0.
             For i As Integer = 1 To fgTmp.Rows - 1
-                p0 = fgTmp(i, 2)
-                pItem = fgTmp(i, 1)
-                pQty = fgTmp(i, 3)
+                pPriceCap = fgTmp(i, FGTMP_PriceCap)
+                pItem = fgTmp(i, FGTMP_ItemName)
+                pQty = fgTmp(i, FGTMP_Qty)
                 ' Both totals add ValFS of each cell's text, so they include every grid row, not
                 ' only the rows with a note.
-                p1 = p1 + bmBase.ValFS(pQty)
-                pAmt = fgTmp(i, 4)
-                p2 = p2 + bmBase.ValFS(pAmt)
+                pTotQty = pTotQty + bmBase.ValFS(pQty)
+                pAmt = fgTmp(i, FGTMP_Amt)
+                pTotAmt = pTotAmt + bmBase.ValFS(pAmt)
                 cFmt = ""
                 cFmt = cFmt & pItem & "#"
                 cFmt = cFmt & pQty & "#"
-                cFmt = cFmt & p0 & "#"
+                cFmt = cFmt & pPriceCap & "#"
                 cFmt = cFmt & fgTmp(i, FGTMP_ItemNote) & ";"
                 ' Every row uses the same format and header as the first AddTable call, so the
                 ' columns line up with the header.
@@ -87,8 +84,8 @@ Partial Public Class fmAP403
             .FontBold = True
             .CurrentY = .CurrentY + 200
             .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterMiddle
-            .Paragraph = bmBase._T("  總數量", "") & ": " & p1
-            .Paragraph = bmBase._T("  總金額", "") & ": " & p2
+            .Paragraph = bmBase._T("  總數量", "") & ": " & pTotQty
+            .Paragraph = bmBase._T("  總金額", "") & ": " & pTotAmt
             .EndDoc()
         End With
         Cursor = System.Windows.Forms.Cursors.Default
@@ -111,7 +108,6 @@ ErrHand:
         On Error GoTo ErrHand
 
         Dim msgTitle As String = ""
-        Dim msgText As String = ""
         Dim Dev = GetSetting("AP7", "KP", "CPrinter", "")
 
         Dim vsp As New frmVSPBlank
@@ -125,9 +121,8 @@ ErrHand:
         Cursor = System.Windows.Forms.Cursors.WaitCursor
 
         vsp.vsp.Preview = True
-        Dim tmpRow = 0
 
-        Dim aLine, cFmt, hLine, pItem, pQty, p0, p1, p2, pAmt
+        Dim aLine, cFmt, hLine, pItem, pQty, pPriceCap, pTotQty, pTotAmt, pAmt
         With vsp.vsp
             .MarginLeft = 200
             .LineSpacing = 120
@@ -154,23 +149,22 @@ ErrHand:
             .TableBorder = VSPrinter8Lib.TableBorderSettings.tbAll
             aLine = "<2200#^500#>600#400;"
             hLine = bmBase._T("項目名稱", "") & "#" & bmBase._T("數", "") & "#" & bmBase._T("金額", "") & "#;"
-            cFmt = hLine
             .AddTable(aLine, "", hLine)
-            p1 = 0
-            p2 = 0
+            pTotQty = 0
+            pTotAmt = 0
             For i As Integer = 1 To fgTmp.Rows - 1
-                p0 = fgTmp(i, 2)
+                pPriceCap = fgTmp(i, FGTMP_PriceCap)
                 ' Only rows whose column 2 equals the translated transfer-out label are printed
                 ' and totalled, so the label in the grid must come from the same translation as
                 ' this comparison.
-                If p0 <> bmBase._T("轉出", "") Then
+                If pPriceCap <> bmBase._T("轉出", "") Then
                     Continue For
                 End If
-                pItem = fgTmp(i, 1)
-                pQty = fgTmp(i, 3)
-                p1 = p1 + bmBase.ValFS(pQty)
-                pAmt = fgTmp(i, 4)
-                p2 = p2 + bmBase.ValFS(pAmt)
+                pItem = fgTmp(i, FGTMP_ItemName)
+                pQty = fgTmp(i, FGTMP_Qty)
+                pTotQty = pTotQty + bmBase.ValFS(pQty)
+                pAmt = fgTmp(i, FGTMP_Amt)
+                pTotAmt = pTotAmt + bmBase.ValFS(pAmt)
                 cFmt = ""
                 cFmt = cFmt & pItem & "#"
                 cFmt = cFmt & pQty & "#"
@@ -182,8 +176,8 @@ ErrHand:
             .FontBold = True
             .CurrentY = .CurrentY + 200
             .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterMiddle
-            .Paragraph = bmBase._T("  總數量", "") & ": " & p1
-            .Paragraph = bmBase._T("  總金額", "") & ": " & p2
+            .Paragraph = bmBase._T("  總數量", "") & ": " & pTotQty
+            .Paragraph = bmBase._T("  總金額", "") & ": " & pTotAmt
             .CurrentY = .CurrentY + 200
             .Paragraph = bmBase._T("  簽  收", "") & ": __________"
             .EndDoc()
@@ -206,7 +200,6 @@ ErrHand:
         On Error GoTo ErrHand
 
         Dim msgTitle As String = ""
-        Dim msgText As String = ""
         Dim Dev = GetSetting("AP7", "KP", "CPrinter", "")
 
         Dim vsp As New frmVSPBlank
@@ -220,9 +213,8 @@ ErrHand:
         Cursor = System.Windows.Forms.Cursors.WaitCursor
 
         vsp.vsp.Preview = True
-        Dim tmpRow = 0
 
-        Dim aLine, cFmt, hLine, pItem, pQty, p0, p1, p2, pAmt
+        Dim aLine, cFmt, hLine, pItem, pQty, pPriceCap, pTotQty, pTotAmt, pAmt
         With vsp.vsp
             ' This slip uses a wider left margin than the other two slips (350 against 200).
             .MarginLeft = 350
@@ -252,20 +244,19 @@ ErrHand:
             ' centred.
             aLine = "<2200#<650#^650;"
             hLine = bmBase._T("項目名稱", "") & "##" & bmBase._T("數量", "") & ";"
-            cFmt = hLine
             .AddTable(aLine, "", hLine)
-            p1 = 0
-            p2 = 0
+            pTotQty = 0
+            pTotAmt = 0
             For i As Integer = 1 To fgTmp.Rows - 1
-                p0 = fgTmp(i, 2)
-                pItem = fgTmp(i, 1)
-                pQty = fgTmp(i, 3)
-                pAmt = fgTmp(i, 4)
-                p1 = p1 + bmBase.ValFS(pQty)
-                p2 = p2 + bmBase.ValFS(pAmt)
+                pPriceCap = fgTmp(i, FGTMP_PriceCap)
+                pItem = fgTmp(i, FGTMP_ItemName)
+                pQty = fgTmp(i, FGTMP_Qty)
+                pAmt = fgTmp(i, FGTMP_Amt)
+                pTotQty = pTotQty + bmBase.ValFS(pQty)
+                pTotAmt = pTotAmt + bmBase.ValFS(pAmt)
                 cFmt = ""
                 cFmt = cFmt & pItem & "#"
-                cFmt = cFmt & p0 & "#"
+                cFmt = cFmt & pPriceCap & "#"
                 cFmt = cFmt & pQty & ";"
                 .AddTable(aLine, hLine, cFmt, " ", " ", True)
             Next
@@ -273,10 +264,10 @@ ErrHand:
             .FontBold = True
             .CurrentY = .CurrentY + 200
             .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterMiddle
-            .Paragraph = bmBase._T("    總數", "") & ": " & p1
+            .Paragraph = bmBase._T("    總數", "") & ": " & pTotQty
             ' The amount total is still added up and printed here, although this slip has no
             ' amount column.
-            .Paragraph = bmBase._T("    金額", "") & ": " & p2
+            .Paragraph = bmBase._T("    金額", "") & ": " & pTotAmt
             .CurrentY = .CurrentY + 200
             .Paragraph = bmBase._T("    簽收", "") & ": __________"
             .EndDoc()
@@ -300,14 +291,13 @@ ErrHand:
         ' Row 0 is the header and -1 means no row is selected. Either way nothing changes.
         If fgTmp.Row >= 1 Then
             Dim tRow As Integer = fgTmp.Row
-            Dim tQty As String = fgTmp(tRow, 3)
+            Dim tQty As String = fgTmp(tRow, FGTMP_Qty)
             Dim dQty As Decimal = Val(tQty)
             ' A price that does not convert to Decimal raises an error before any cell changes, so
             ' the row is left as it was.
-            Dim dPrice As Decimal = fgTmp(tRow, 5)
-            Dim dTotal As Decimal
+            Dim dPrice As Decimal = fgTmp(tRow, FGTMP_Price)
             dQty = dQty - 1
-            fgTmp(tRow, 3) = dQty
+            fgTmp(tRow, FGTMP_Qty) = dQty
             AdjustS2Qty()
             ' Reaching exactly zero removes the row rather than keeping a zero-quantity line. The
             ' totals are recalculated in both branches.
@@ -317,8 +307,7 @@ ErrHand:
             Else
                 ' The amount always comes from the price column, never from the old amount. For
                 ' example, a quantity of 3 at 25.5 becomes 2 at 51.
-                dTotal = dQty * dPrice
-                fgTmp(tRow, 4) = dTotal
+                fgTmp(tRow, FGTMP_Amt) = dQty * dPrice
                 CalcTotal()
             End If
         End If
@@ -335,16 +324,14 @@ ErrHand:
         On Error GoTo ErrHand
         If fgTmp.Row >= 1 Then
             Dim tRow As Integer = fgTmp.Row
-            Dim tQty As String = fgTmp(tRow, 3)
+            Dim tQty As String = fgTmp(tRow, FGTMP_Qty)
             Dim dQty As Decimal = Val(tQty)
-            Dim dPrice As Decimal = fgTmp(tRow, 5)
-            Dim dTotal As Decimal
+            Dim dPrice As Decimal = fgTmp(tRow, FGTMP_Price)
             ' For example, a quantity of 2 at 10 becomes 3, and the amount becomes 30.
             dQty = dQty + 1
-            fgTmp(tRow, 3) = dQty
+            fgTmp(tRow, FGTMP_Qty) = dQty
             AdjustS2Qty()
-            dTotal = dQty * dPrice
-            fgTmp(tRow, 4) = dTotal
+            fgTmp(tRow, FGTMP_Amt) = dQty * dPrice
             CalcTotal()
         End If
 ExitHere:
@@ -361,7 +348,6 @@ ErrHand:
         Dim tRow As Integer
         Dim dQty As Decimal
         Dim dPrice As Decimal
-        Dim dTotal As Decimal
         Dim st_out As String = ""
 
         If fgTmp.Row >= 1 Then
@@ -371,16 +357,15 @@ ErrHand:
             If frmNumKey.ShowInput(st_out, "", "") Then
                 dQty = Val(st_out)
                 ' The quantity keyed in replaces the old one. It is not added to it.
-                fgTmp(tRow, 3) = dQty
+                fgTmp(tRow, FGTMP_Qty) = dQty
                 AdjustS2Qty()
                 ' Keying 0, or text that Val reads as 0, deletes the row.
                 If dQty = 0 Then
                     fgTmp.RemoveItem(tRow)
                     CalcTotal()
                 Else
-                    dPrice = fgTmp(tRow, 5)
-                    dTotal = dQty * dPrice
-                    fgTmp(tRow, 4) = dTotal
+                    dPrice = fgTmp(tRow, FGTMP_Price)
+                    fgTmp(tRow, FGTMP_Amt) = dQty * dPrice
                     CalcTotal()
                 End If
             Else

@@ -151,7 +151,7 @@ Partial Class fmAP403
         '
         Me.lblProgID.FlatStyle = System.Windows.Forms.FlatStyle.Popup
         Me.lblProgID.Font = New System.Drawing.Font("Times New Roman", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblProgID.Location = New System.Drawing.Point(FGTMP_Remark, 9)
+        Me.lblProgID.Location = New System.Drawing.Point(12, 9)
         Me.lblProgID.Name = "lblProgID"
         Me.lblProgID.Size = New System.Drawing.Size(110, 26)
         Me.lblProgID.TabIndex = 1
@@ -208,7 +208,7 @@ Partial Class fmAP403
         Me.lblMsg.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.lblMsg.Name = "lblMsg"
         Me.lblMsg.Size = New System.Drawing.Size(580, 35)
-        Me.lblMsg.TabIndex = FGTMP_Remark
+        Me.lblMsg.TabIndex = 12
         Me.lblMsg.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'lblMode
@@ -218,7 +218,7 @@ Partial Class fmAP403
         Me.lblMode.Location = New System.Drawing.Point(9, 9)
         Me.lblMode.Name = "lblMode"
         Me.lblMode.Size = New System.Drawing.Size(146, 26)
-        Me.lblMode.TabIndex = FGTMP_DelMark
+        Me.lblMode.TabIndex = 11
         Me.lblMode.Text = "lblMode"
         Me.lblMode.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
@@ -228,7 +228,7 @@ Partial Class fmAP403
         Me.cmdExit.Location = New System.Drawing.Point(912, 3)
         Me.cmdExit.Name = "cmdExit"
         Me.cmdExit.Size = New System.Drawing.Size(108, 35)
-        Me.cmdExit.TabIndex = FGTMP_ItemNote
+        Me.cmdExit.TabIndex = 10
         Me.cmdExit.Text = "結束"
         Me.cmdExit.UseVisualStyleBackColor = True
         '
@@ -400,7 +400,7 @@ Partial Class fmAP403
         '
         Me.cmdMenuItem.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.cmdMenuItem.Font = New System.Drawing.Font("新細明體", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
-        Me.cmdMenuItem.Location = New System.Drawing.Point(FGTMP_Price3Cap, FGTMP_Price2Cap)
+        Me.cmdMenuItem.Location = New System.Drawing.Point(21, 20)
         Me.cmdMenuItem.Name = "cmdMenuItem"
         Me.cmdMenuItem.Size = New System.Drawing.Size(100, 40)
         Me.cmdMenuItem.TabIndex = 78
@@ -505,7 +505,7 @@ Partial Class fmAP403
         Me.cmdItemNote.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.cmdItemNote.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.cmdItemNote.Font = New System.Drawing.Font("新細明體", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
-        Me.cmdItemNote.Location = New System.Drawing.Point(373, FGTMP_ItemNote)
+        Me.cmdItemNote.Location = New System.Drawing.Point(373, 10)
         Me.cmdItemNote.Name = "cmdItemNote"
         Me.cmdItemNote.Size = New System.Drawing.Size(90, 40)
         Me.cmdItemNote.TabIndex = 80
@@ -529,7 +529,7 @@ Partial Class fmAP403
         '
         Me.cmdMenuType.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.cmdMenuType.Font = New System.Drawing.Font("新細明體", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
-        Me.cmdMenuType.Location = New System.Drawing.Point(FGTMP_RNo, FGTMP_Price3)
+        Me.cmdMenuType.Location = New System.Drawing.Point(22, 18)
         Me.cmdMenuType.Name = "cmdMenuType"
         Me.cmdMenuType.Size = New System.Drawing.Size(100, 40)
         Me.cmdMenuType.TabIndex = 77
@@ -626,7 +626,7 @@ Partial Class fmAP403
         '
         Me.Label1.Location = New System.Drawing.Point(278, 9)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(49, FGTMP_Price3)
+        Me.Label1.Size = New System.Drawing.Size(49, 18)
         Me.Label1.TabIndex = 96
         Me.Label1.Text = "時間:"
         '
@@ -662,7 +662,7 @@ Partial Class fmAP403
         Me.txtProdTime.Font = New System.Drawing.Font("Tahoma", 12.0!, System.Drawing.FontStyle.Bold)
         Me.txtProdTime.Location = New System.Drawing.Point(277, 27)
         Me.txtProdTime.Name = "txtProdTime"
-        Me.txtProdTime.Size = New System.Drawing.Size(65, FGTMP_Price2Cap)
+        Me.txtProdTime.Size = New System.Drawing.Size(65, 20)
         Me.txtProdTime.TabIndex = 92
         Me.txtProdTime.Text = "Text1"
         Me.txtProdTime.TextAlign = System.Drawing.ContentAlignment.MiddleRight

@@ -64,7 +64,6 @@ Partial Public Class fmAP403
 
 #Region "Declaration"
 
-    Private mSelectedType As MENUTYPE
     Private mvProdDate As Object
     Private mvMenuTypeFontSize As Object
     Private mvMenuItemFontSize As Object
@@ -72,10 +71,10 @@ Partial Public Class fmAP403
     Private msOutStore As String
 
     ''' <summary>
-    ''' 0.01 has no exact Double representation, so sums of this step carry small binary rounding
-    ''' errors. For example, ten additions do not equal exactly 0.1.
+    ''' A Price2 or Price3 of exactly 0.01 marks that price as off: the category discount in
+    ''' AddOrderTmp leaves it as it is.
     ''' </summary>
-    Private Const C_ITEMPRICEOFF As Double = 0.01 '=¼W¥[®e« ¨C­Ó´Á¾÷³f +0.01
+    Private Const C_ITEMPRICEOFF As Double = 0.01
 
     ''' <summary>
     ''' Column indexes into the fgTmp grid, numbered 0 to 22 with no gaps. The grid needs at least
@@ -92,6 +91,7 @@ Partial Public Class fmAP403
     Const FGTMP_ItemType As Integer = 7
     Const FGTMP_TypeNo As Integer = 8
     Const FGTMP_KPType As Integer = 9
+    Const FGTMP_ItemNote As Integer = 10
     Const FGTMP_DelMark As Integer = 11
     Const FGTMP_Remark As Integer = 12
     Const FGTMP_AvailQty As Integer = 13
@@ -111,7 +111,7 @@ Partial Public Class fmAP403
 
 #End Region
 
-#Region " Windows¨Ç¸m¥Nºù¸Ì²£¥Íªº±`¦¡ "
+#Region " Windows Form Designer generated code "
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
