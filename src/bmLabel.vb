@@ -10,16 +10,16 @@ Public Module bmLabel
     ' 35 x 25 mm: name, price, item code, the caption lines, production and expiry dates.
     Public Sub TDP_35X25P(ByVal PrtQty As String, ByVal ItemName As String, ByVal Price As String, ByVal ItemCode As String, _
                           ByVal PriceCap1 As String, ByVal PriceCap2 As String, ByVal PriceCap3 As String, _
-                          ByVal ltrm As String, ByVal WJ As String, ByVal Printer As String)
+                          ByVal ProdDate As String, ByVal EndDate As String, ByVal Printer As String)
         PrintLabel(PrtQty, Printer, 35, 25, ItemName, PriceLine(Price, ItemCode), PriceCap1, PriceCap2, PriceCap3, _
-                   "製造日期:" & ltrm, IIf(WJ = "", "", "有效日期:" & WJ))
+                   "製造日期:" & ProdDate, IIf(EndDate = "", "", "有效日期:" & EndDate))
     End Sub
 
     ' The same label as TDP_35X25P.
     Public Sub TDP_35X25B(ByVal PrtQty As String, ByVal ItemName As String, ByVal Price As String, ByVal ItemCode As String, _
                           ByVal PriceCap1 As String, ByVal PriceCap2 As String, ByVal PriceCap3 As String, _
-                          ByVal ltrm As String, ByVal WJ As String, ByVal Printer As String)
-        TDP_35X25P(PrtQty, ItemName, Price, ItemCode, PriceCap1, PriceCap2, PriceCap3, ltrm, WJ, Printer)
+                          ByVal ProdDate As String, ByVal EndDate As String, ByVal Printer As String)
+        TDP_35X25P(PrtQty, ItemName, Price, ItemCode, PriceCap1, PriceCap2, PriceCap3, ProdDate, EndDate, Printer)
     End Sub
 
     ' 35 x 25 mm without the dates.

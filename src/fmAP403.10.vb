@@ -100,14 +100,13 @@ Partial Public Class fmAP403
 
     Private Sub cmdPrintLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrintLabel.Click
         On Error GoTo ErrProc
-        Dim s As Object
         Dim ItemName As String
         Dim ItemCode As String, PrtQty As String
-        Dim Vntfile As Object, Printer As Object
-        Dim Printer1 As String, PriceCap As String
+        Dim LabelModel As Object, Printer As Object
+        Dim TypeNo As String
         Dim PriceCap1 As String, PriceCap2 As String
-        Dim PriceCap3 As String, ltrm As String
-        Dim WJ As String
+        Dim PriceCap3 As String, ProdDate As String
+        Dim EndDate As String
         Dim Msg As String
         Dim ix As Integer
         Dim Price As String, DelMark As String
@@ -120,20 +119,19 @@ Partial Public Class fmAP403
         Msg = ""
         ' GetSetting reads the per-user VB settings for AP7\KP and returns "" when the value is
         ' missing.
-        Vntfile = GetSetting("AP7", "KP", "PrintLabel", "")
+        LabelModel = GetSetting("AP7", "KP", "PrintLabel", "")
         Printer = GetSetting("AP7", "KP", "LabelPrinter", "")
-        Printer1 = "FitsTSCPRN"
-        sUseTSCPrint = GetParamValue(Printer1, tmp, Nothing)
+        sUseTSCPrint = GetParamValue("FitsTSCPRN", tmp, Nothing)
         If sUseTSCPrint = False Then tmp = "" Else tmp = UCase(tmp)
         ' The TSC parameter overrides the printer model saved in settings. The value is
         ' upper-cased, so "y" also counts. When GetParamValue returns False, tmp is cleared and
         ' the saved model stays in effect.
         If tmp = "Y" Then
-            Vntfile = "FITSTSCPRN"
+            LabelModel = "FITSTSCPRN"
         End If
         ' Only the models listed below pass this check. Any other value, including the empty
         ' default from GetSetting, shows the "model not set" message and stops.
-        Select Case Vntfile
+        Select Case LabelModel
             Case "TDP_35", "TDP_35B", "TDP_35C", "TDP_F40", "FITSTSCPRN"
             Case Else
                 Msg = _T("生產標籤印表機型未設定", "")
@@ -146,41 +144,38 @@ Partial Public Class fmAP403
         If ix < 1 Or ix > Me.fgTmp.Rows - 1 Then
             GoTo ExitProc
         Else
-            ' These fixed column numbers (1 name, 8 price caption, 5 price, 3 quantity) must match
-            ' the grid layout.
-            ItemName = Me.fgTmp(ix, 1)
-            PriceCap = Me.fgTmp(ix, 8)
+            ItemName = Me.fgTmp(ix, FGTMP_ItemName)
+            TypeNo = Me.fgTmp(ix, FGTMP_TypeNo)
             ItemCode = Me.fgTmp(ix, Fgtmp_ItemCode)
-            Price = Me.fgTmp(ix, 5)
-            PrtQty = Me.fgTmp(ix, 3)
-            ltrm = ""
-            WJ = ""
+            Price = Me.fgTmp(ix, FGTMP_Price)
+            PrtQty = Me.fgTmp(ix, FGTMP_Qty)
+            ProdDate = ""
+            EndDate = ""
             PriceCap1 = ""
             PriceCap2 = ""
             PriceCap3 = ""
-            Select Case Vntfile
+            Select Case LabelModel
                 Case "TDP_35"
                     ' If ShowForm returns False, nothing is printed. The caption variables were
                     ' reset to empty just above, so every label starts from blank values.
-                    If fmProdLabel.ShowForm(PriceCap, ItemName, PriceCap1, PriceCap2, PriceCap3, ltrm, WJ) = False Then
+                    If fmProdLabel.ShowForm(TypeNo, ItemName, PriceCap1, PriceCap2, PriceCap3, ProdDate, EndDate) = False Then
                         GoTo ExitProc
                     Else
-                        TDP_35X25P(PrtQty, ItemName, Price, ItemCode, PriceCap1, PriceCap2, PriceCap3, ltrm, WJ, Printer)
+                        TDP_35X25P(PrtQty, ItemName, Price, ItemCode, PriceCap1, PriceCap2, PriceCap3, ProdDate, EndDate, Printer)
                     End If
                 Case "TDP_35B"
-                    If fmProdLabel.ShowForm(PriceCap, ItemName, PriceCap1, PriceCap2, PriceCap3, ltrm, WJ) = False Then
+                    If fmProdLabel.ShowForm(TypeNo, ItemName, PriceCap1, PriceCap2, PriceCap3, ProdDate, EndDate) = False Then
                         GoTo ExitProc
                     Else
-                        TDP_35X25B(PrtQty, ItemName, Price, ItemCode, PriceCap1, PriceCap2, PriceCap3, ltrm, WJ, Printer)
+                        TDP_35X25B(PrtQty, ItemName, Price, ItemCode, PriceCap1, PriceCap2, PriceCap3, ProdDate, EndDate, Printer)
                     End If
                 Case "TDP_35C"
-                    If fmProdLabel.ShowForm(PriceCap, ItemName, PriceCap1, PriceCap2, PriceCap3, ltrm, WJ) = False Then
+                    If fmProdLabel.ShowForm(TypeNo, ItemName, PriceCap1, PriceCap2, PriceCap3, ProdDate, EndDate) = False Then
                         GoTo ExitProc
                     Else
                         TDP_35X25C(PrtQty, ItemName, Price, ItemCode, PriceCap1, PriceCap2, PriceCap3, Printer)
                     End If
                 Case "TDP_F40"
-                    PrtQty = fgTmp(ix, 3)
                     ItemNote = fgTmp(ix, FGTMP_ItemNote)
                     ' Plus signs and spaces are removed from the note before it becomes the weight
                     ' text, so "+ 1.2kg" prints as "重量:1.2kg".
@@ -205,8 +200,7 @@ Partial Public Class fmAP403
                         pFile.WriteLine(ItemName)
                         pFile.Close()
                     End If
-                    s = App.Path & "\" & "FitsTSCPrn.exe " & ItemCode & " " & PrtQty
-                    Shell(s, AppWinStyle.Hide)
+                    Shell(App.Path & "\" & "FitsTSCPrn.exe " & ItemCode & " " & PrtQty, AppWinStyle.Hide)
             End Select
         End If
         GoTo ExitProc
@@ -223,9 +217,8 @@ ExitProc:
 
     Private Sub cmdProdType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdProdType.Click
         On Error GoTo ErrProc
-        Dim RowData As String
         Dim Msg As String
-        Msg = "" : RowData = ""
+        Msg = ""
         ' The button caption doubles as the screen state. Any caption other than "輸入類型" means a
         ' type is in use, so pressing asks to clear the list and resets the caption. Changing that
         ' literal breaks the toggle.

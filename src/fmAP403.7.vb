@@ -16,25 +16,25 @@ Partial Public Class fmAP403
         '處理 -特賣4.專案1700, 改變S2後, 後續行改為S2
         Dim liCou As Object
         Dim lvPriceType As Object
-        Dim lvNote As Object
+        Dim lvPriceCap As Object
 
         On Error GoTo ErrHand
         ' The last line has no following lines to update.
         If fgTmp.Row = fgTmp.Rows - 1 Then Exit Sub
-        Select Case fgTmp.Item(fgTmp.Row, 7)
+        Select Case fgTmp.Item(fgTmp.Row, FGTMP_ItemType)
             Case "S1", "SN"
-                Select Case fgTmp.Item(fgTmp.Row + 1, 7)
+                Select Case fgTmp.Item(fgTmp.Row + 1, FGTMP_ItemType)
                     Case "S2", "S3", "SX", "A1", "IA"
-                        lvPriceType = fgTmp.Item(fgTmp.Row, 6)
-                        lvNote = fgTmp.Item(fgTmp.Row, 2)
+                        lvPriceType = fgTmp.Item(fgTmp.Row, FGTMP_PriceType)
+                        lvPriceCap = fgTmp.Item(fgTmp.Row, FGTMP_PriceCap)
 
                         For liCou = fgTmp.Row + 1 To fgTmp.Rows - 1 Step 1
-                            Select Case fgTmp.Item(liCou, 7)
+                            Select Case fgTmp.Item(liCou, FGTMP_ItemType)
                                 ' Copying stops at the first line whose column 7 is not S2, SX, S3
                                 ' or A1. An IA line therefore starts the check but gets no copy.
                                 Case "S2", "SX", "S3", "A1"
-                                    fgTmp.Item(liCou, 6) = lvPriceType
-                                    fgTmp.Item(liCou, 2) = lvNote
+                                    fgTmp.Item(liCou, FGTMP_PriceType) = lvPriceType
+                                    fgTmp.Item(liCou, FGTMP_PriceCap) = lvPriceCap
                                 Case Else
                                     Exit For
                             End Select
@@ -59,17 +59,15 @@ ErrHand:
     ''' </summary>
     Public Sub SetItemPrice(ByVal pvSetType As Object)
         Dim lvMsg As String
-        Dim lvNewPrice As Object
-        Dim lvOldPrice As Object
-        Dim lvPriceType As Object
+        Dim lvNewPriceCap As Object
+        Dim lvOldPriceCap As Object
 
         On Error GoTo ErrHand
         ' Row 0 is the grid header, so nothing happens when no item line is selected.
         If fgTmp.Row >= 1 Then
-            lvNewPrice = ValFS(fgTmp.Item(fgTmp.Row, 3))
-            lvPriceType = fgTmp.Item(fgTmp.Row, 2)
+            lvOldPriceCap = fgTmp.Item(fgTmp.Row, FGTMP_PriceCap)
 
-            Select Case lvPriceType
+            Select Case lvOldPriceCap
                 ' Assembled and disassembled lines keep their type, and totals are not
                 ' recalculated.
                 Case _T("組合", ""), _T("分解", "")
@@ -78,36 +76,34 @@ ErrHand:
                     Exit Sub
             End Select
 
-            lvOldPrice = fgTmp.Item(fgTmp.Row, 6)
-
             Select Case pvSetType
                 ' HQIN sets type 1 but keeps the line's note. Price1 clears it.
                 Case "HQIN"
-                    fgTmp.Item(fgTmp.Row, 6) = "1"
-                    fgTmp.Item(fgTmp.Row, 2) = _T("配送", "")
+                    fgTmp.Item(fgTmp.Row, FGTMP_PriceType) = "1"
+                    fgTmp.Item(fgTmp.Row, FGTMP_PriceCap) = _T("配送", "")
                 Case "Price1"
-                    fgTmp.Item(fgTmp.Row, 6) = "1"
-                    lvNewPrice = cmdPrice1.Text
-                    fgTmp.Item(fgTmp.Row, 2) = ""
+                    fgTmp.Item(fgTmp.Row, FGTMP_PriceType) = "1"
+                    lvNewPriceCap = cmdPrice1.Text
+                    fgTmp.Item(fgTmp.Row, FGTMP_PriceCap) = ""
 
                     fgTmp.Item(fgTmp.Row, FGTMP_ItemNote) = ""
 
                 Case "Price2"
-                    fgTmp.Item(fgTmp.Row, 6) = "2"
-                    lvNewPrice = cmdPrice2.Text
-                    fgTmp.Item(fgTmp.Row, 2) = lvNewPrice
+                    fgTmp.Item(fgTmp.Row, FGTMP_PriceType) = "2"
+                    lvNewPriceCap = cmdPrice2.Text
+                    fgTmp.Item(fgTmp.Row, FGTMP_PriceCap) = lvNewPriceCap
                 Case "Price3"
-                    fgTmp.Item(fgTmp.Row, 6) = "3"
-                    lvNewPrice = cmdPrice3.Text
-                    fgTmp.Item(fgTmp.Row, 2) = lvNewPrice
+                    fgTmp.Item(fgTmp.Row, FGTMP_PriceType) = "3"
+                    lvNewPriceCap = cmdPrice3.Text
+                    fgTmp.Item(fgTmp.Row, FGTMP_PriceCap) = lvNewPriceCap
                 Case "Price4"
-                    fgTmp.Item(fgTmp.Row, 6) = "4"
-                    lvNewPrice = cmdPrice4.Text
-                    fgTmp.Item(fgTmp.Row, 2) = lvNewPrice
+                    fgTmp.Item(fgTmp.Row, FGTMP_PriceType) = "4"
+                    lvNewPriceCap = cmdPrice4.Text
+                    fgTmp.Item(fgTmp.Row, FGTMP_PriceCap) = lvNewPriceCap
                 Case "Price5"
-                    fgTmp.Item(fgTmp.Row, 6) = "5"
-                    lvNewPrice = cmdPrice5.Text
-                    fgTmp.Item(fgTmp.Row, 2) = lvNewPrice
+                    fgTmp.Item(fgTmp.Row, FGTMP_PriceType) = "5"
+                    lvNewPriceCap = cmdPrice5.Text
+                    fgTmp.Item(fgTmp.Row, FGTMP_PriceCap) = lvNewPriceCap
             End Select
 
             '處理x型別, 改變為s2後, 則該原規則自動拆分
@@ -130,9 +126,6 @@ ErrHand:
     Private Sub cmdPrice1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrice1.Click
         On Error GoTo ErrHand
 
-        Dim lvMsg As String = ""
-        Dim lvStoreName As String = ""
-
         Call SetItemPrice("Price1")
 
         ' The first line also sets every line, but only when gvCustApp is MILK.
@@ -147,11 +140,11 @@ ErrHand:
         Resume Next
     End Sub
 
-    ' Added For 奶機
+    ' 奶機 (gvCustApp = "MILK"): every line gets the same price type, caption and note.
     Private Sub updateTmpRowAll(ByVal piRow As Integer, ByVal psSetType As String, ByVal psItemNote As String)
         On Error GoTo ErrHand
 
-        Dim lvNewPrice As String
+        Dim lvPriceCap As String
 
         Dim lvPriceType As String
         Dim liIdx As Integer
@@ -161,33 +154,33 @@ ErrHand:
         Select Case psSetType
             Case "Price1"
                 lvPriceType = "1"
-                lvNewPrice = ""
+                lvPriceCap = ""
             Case "Price2"
                 lvPriceType = "2"
-                lvNewPrice = cmdPrice2.Text
+                lvPriceCap = cmdPrice2.Text
             Case "Price3"
                 lvPriceType = "3"
-                lvNewPrice = cmdPrice3.Text
+                lvPriceCap = cmdPrice3.Text
             Case "Price4"
                 lvPriceType = "4"
-                lvNewPrice = cmdPrice4.Text()
+                lvPriceCap = cmdPrice4.Text()
             Case "Price5"
                 lvPriceType = "5"
-                lvNewPrice = cmdPrice5.Text
+                lvPriceCap = cmdPrice5.Text
 
             ' Any other psSetType is written into column 2 as given, with price type 1.
             Case Else
                 lvPriceType = "1"
-                lvNewPrice = psSetType
+                lvPriceCap = psSetType
 
         End Select
 
         For liIdx = 1 To fgTmp.Rows - 1
             ' The loop starts at 1 so the header row is left alone.
             fgTmp.Item(liIdx, FGTMP_ItemNote) = psItemNote
-            fgTmp.Item(liIdx, 6) = lvPriceType
+            fgTmp.Item(liIdx, FGTMP_PriceType) = lvPriceType
 
-            fgTmp.Item(liIdx, 2) = lvNewPrice
+            fgTmp.Item(liIdx, FGTMP_PriceCap) = lvPriceCap
 
         Next liIdx
 
@@ -206,8 +199,7 @@ ErrHand:
     Private Sub cmdPrice3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrice3.Click
         On Error GoTo ErrHand
 
-        Dim lvMsg As String = ""
-        Dim lvStoreName As String = "", lvStoreID As String = ""
+        Dim lvStoreID As String = ""
 
         Call SetItemPrice("Price3")
 
@@ -234,9 +226,6 @@ ErrHand:
     Private Sub cmdPrice4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrice4.Click
         On Error GoTo ErrHand
 
-        Dim lvMsg As String = ""
-        Dim lvStoreName As String = ""
-
         Call SetItemPrice("Price4")
 
         If fgTmp.Row = 1 And gvCustApp = "MILK" Then updateTmpRowAll(fgTmp.Row, "Price4", "")
@@ -252,9 +241,6 @@ ErrHand:
 
     Private Sub cmdPrice5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrice5.Click
         On Error GoTo ErrHand
-
-        Dim lvMsg As String = ""
-        Dim lvStoreName As String = ""
 
         Call SetItemPrice("Price5")
 
@@ -274,26 +260,21 @@ ErrHand:
     ''' other type goes straight to free-text input.
     ''' </summary>
     Private Sub cmdServType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdServType.Click
-        Dim lvMI09 As Object
-        Dim lvReturnVar As Object
-        Dim lvInVar As Object
+        Dim lvItemNote As Object
+        Dim lvStoreDscp As Object
+        Dim lvStoreCode As Object
 
         On Error GoTo ErrHand
 
         Dim lvMsg As String = ""
-        Dim lvStoreName As String = ""
 
         Dim lvServType As Object
-        Dim lvItemLID As Object
         Dim lvPriceType As Object
-        Dim lvIN108 As Object
         Dim rs As FitsRS
 
         If fgTmp.Row >= 1 Then
-            lvIN108 = ValFS(fgTmp.Item(fgTmp.Row, 8))
-            lvItemLID = ValFS(fgTmp.Item(fgTmp.Row, 5))
-            lvPriceType = fgTmp.Item(fgTmp.Row, 6)
-            lvServType = fgTmp.Item(fgTmp.Row, 2)
+            lvPriceType = fgTmp.Item(fgTmp.Row, FGTMP_PriceType)
+            lvServType = fgTmp.Item(fgTmp.Row, FGTMP_PriceCap)
 
             Select Case lvPriceType
                 Case "1"
@@ -310,12 +291,12 @@ ErrHand:
                         lvMsg = _T("未設定分店代碼表(StoreID)", "")
                         DisplblMsg(lblMsg, lvMsg, 0)
                     Else
-                        If frmCombo.PickRST(rs, lvInVar, lvReturnVar, "序號", _T("分店別", "")) = False Then
-                            lvReturnVar = ""
+                        If frmCombo.PickRST(rs, lvStoreCode, lvStoreDscp, "序號", _T("分店別", "")) = False Then
+                            lvStoreDscp = ""
                         Else
-                            lvMI09 = lvReturnVar
-                            fgTmp.Item(fgTmp.Row, FGTMP_ItemNote) = lvMI09
-                            lvMsg = lvServType & ":" & lvMI09
+                            lvItemNote = lvStoreDscp
+                            fgTmp.Item(fgTmp.Row, FGTMP_ItemNote) = lvItemNote
+                            lvMsg = lvServType & ":" & lvItemNote
                             DisplblMsg(lblMsg, lvMsg, 0)
                             ' A picked store skips the free-text prompt.
                             GoTo ExitHand
@@ -323,11 +304,11 @@ ErrHand:
                     End If
 
             End Select
-            If frmANumKey.ShowInput2(lvMI09, _T("請輸入備註", ""), "") = False Then
+            If frmANumKey.ShowInput2(lvItemNote, _T("請輸入備註", ""), "") = False Then
                 GoTo ExitHand
             Else
-                fgTmp.Item(fgTmp.Row, FGTMP_ItemNote) = lvMI09
-                lvMsg = lvServType & ":" & lvMI09
+                fgTmp.Item(fgTmp.Row, FGTMP_ItemNote) = lvItemNote
+                lvMsg = lvServType & ":" & lvItemNote
                 DisplblMsg(lblMsg, lvMsg, 0)
             End If
 
@@ -346,9 +327,6 @@ ErrHand:
 
     Private Sub cmdHQIn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHQIn.Click
         On Error GoTo ErrHand
-
-        Dim lvMsg As String = ""
-        Dim lvStoreName As String = ""
 
         Call SetItemPrice("HQIN")
 

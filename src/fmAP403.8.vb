@@ -6,24 +6,21 @@ Partial Public Class fmAP403
 	Private Sub cmdItemPack_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdItemPack.Click, cmdItemUnPack.Click
 		Dim OldRow As Object
 		Dim j As Integer
-		Dim iR As String
 		Dim RS As FitsRS
 		Dim Msg As String
 
         On Error GoTo ERR1
 
         Msg = ""
-		iR = ""
 		' Row 0 is the header row, so nothing happens unless a data row is selected.
 		If fgTmp.Row >= 1 Then
 			OldRow = fgTmp.Row
-            Dim SaleNo, TypeNo, ItemName, ItemType, Price, PackMark As Object
-            Dim KPtype, OpenCode, ItemCode, AddSType, CF, RowText As Object
-            Dim nAmt, nBase, nQty, nRow As Object
-			SaleNo = fgTmp.Item(fgTmp.Row, 1) '銷貨編號(以異動日期流水號)
-			nAmt = fgTmp.Item(fgTmp.Row, 7) '套數
-			nBase = ValFS(CStr(fgTmp.Item(fgTmp.Row, 3))) '數量
-			CF = fgTmp.Item(fgTmp.Row, 2) '處理記號
+            Dim PackItemName, TypeNo, ItemName, ItemType, Price, PackMark As Object
+            Dim KPtype, ItemCode, AddSType, CF, RowText As Object
+            Dim nBase, nQty, nRow As Object
+			PackItemName = fgTmp.Item(fgTmp.Row, FGTMP_ItemName) '品名
+			nBase = ValFS(CStr(fgTmp.Item(fgTmp.Row, FGTMP_Qty))) '數量
+			CF = fgTmp.Item(fgTmp.Row, FGTMP_PriceCap) '處理記號
 			' 分解 (cmdItemUnPack) mirrors 組合: the line goes out (3) and its components come in (2).
 			PackMark = IIf(eventSender Is cmdItemUnPack, _T("分解", ""), _T("組合", ""))
             Select Case CF
@@ -38,8 +35,8 @@ Partial Public Class fmAP403
             End Select
             vSQL = "Select * From menuitem "
 			' Component setup rows are menu items with TypeNo above 9999 whose remark equals this
-			' line's sale number. The ordering fixes the order in which they are inserted.
-			vSQL = vSQL & " Where TypeNo > 9999 and remark = " & QuotStr(SaleNo, False)
+			' line's item name. The ordering fixes the order in which they are inserted.
+			vSQL = vSQL & " Where TypeNo > 9999 and remark = " & QuotStr(PackItemName, False)
 			vSQL = vSQL & " Order By TypeNo, ItemNo"
 			RS = goFC.Execute(vSQL, 0)
 			If RS.EOF Then
@@ -47,8 +44,8 @@ Partial Public Class fmAP403
 				Call frmMsg.ShowMsg(Msg, "", False)
 				GoTo ExitSub
 			End If
-			fgTmp.Item(fgTmp.Row, 6) = IIf(PackMark = _T("組合", ""), "2", "3")
-			fgTmp.Item(fgTmp.Row, 2) = PackMark
+			fgTmp.Item(fgTmp.Row, FGTMP_PriceType) = IIf(PackMark = _T("組合", ""), "2", "3")
+			fgTmp.Item(fgTmp.Row, FGTMP_PriceCap) = PackMark
 			' On the last row, components are appended at the end. Otherwise they go directly
 			' below the bundle, and nRow advances so that setup order is kept.
 			If OldRow = fgTmp.Rows - 1 Then
@@ -62,7 +59,6 @@ Partial Public Class fmAP403
 				ItemType = RS.Item("ItemType") & ""
 				Price = ValFS(RS.Item("Price1") & "")
 				KPtype = RS.Item("KPtype") & ""
-				OpenCode = RS.Item("OpenCode") & ""
 				ItemCode = RS.Item("ItemCode") & ""
 				AddSType = IIf(PackMark = _T("組合", ""), "3", "2")
 				CF = PackMark
@@ -83,18 +79,18 @@ Partial Public Class fmAP403
                         nQty = nBase * ValFS(ItemType)
                     Case "50"
                         nQty = nBase * ValFS(ItemType)
-                    Case "QA" '記事
-                        nQty = nBase * FGTMP_ItemNote
-                    Case "QB" '註記
-                        nQty = nBase * FGTMP_DelMark
-                    Case "QC" '內容
-                        nQty = nBase * FGTMP_Remark
-                    Case "QD" '可用量
-                        nQty = nBase * FGTMP_AvailQty
-                    Case "QE" '品項代號
-                        nQty = nBase * Fgtmp_ItemCode
-                    Case "QF" '控制碼
-                        nQty = nBase * Fgtmp_CtrlFlag
+                    Case "QA"
+                        nQty = nBase * 10
+                    Case "QB"
+                        nQty = nBase * 11
+                    Case "QC"
+                        nQty = nBase * 12
+                    Case "QD"
+                        nQty = nBase * 13
+                    Case "QE"
+                        nQty = nBase * 14
+                    Case "QF"
+                        nQty = nBase * 15
                     Case Else
                         nQty = nBase
                 End Select
@@ -104,25 +100,25 @@ Partial Public Class fmAP403
 				RowText = RowText & nQty & vbTab '數量
 				' Amount is unit price times the scaled quantity, e.g. 50 × 6 = 300.
 				RowText = RowText & Price * nQty & vbTab '金額
-				RowText = RowText & Price & vbTab '單價合計
+				RowText = RowText & Price & vbTab '單價
 				RowText = RowText & AddSType & vbTab
 				RowText = RowText & ItemType & vbTab
-				RowText = RowText & TypeNo & vbTab '扣別碼
-				RowText = RowText & KPtype & vbTab '採購原則(進貨記錄)
-				RowText = RowText & "" & vbTab '供應廠商
-				RowText = RowText & "" & vbTab '廠商電話
+				RowText = RowText & TypeNo & vbTab ' FGTMP_TypeNo
+				RowText = RowText & KPtype & vbTab ' FGTMP_KPType
+				RowText = RowText & "" & vbTab ' FGTMP_ItemNote (口味)
+				RowText = RowText & "" & vbTab ' FGTMP_DelMark
 				RowText = RowText & ItemCode '品號
 				If nRow < 0 Then
 					fgTmp.AddItem(RowText)
 					fgTmp.Row = fgTmp.Rows - 1
-					fgTmp.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, fgTmp.Rows - 1, 1) = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
+					fgTmp.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, fgTmp.Rows - 1, FGTMP_ItemName) = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
 					fgTmp.RowHidden(fgTmp.Rows - 1) = True
 					' Keeps the per-bundle multiplier, e.g. 6 / 2 = 3, or 1.5 / 0.5 = 3 for a quantity
 					' keyed with a point.
 					fgTmp.RowData(fgTmp.Rows - 1) = nQty / nBase
 				Else
 					fgTmp.AddItem(RowText, CInt(nRow))
-					fgTmp.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, CInt(nRow), 1) = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
+					fgTmp.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpAlignment, CInt(nRow), FGTMP_ItemName) = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
 					fgTmp.RowHidden(CInt(nRow)) = True
 					fgTmp.RowData(CInt(nRow)) = nQty / nBase
 					nRow = nRow + 1
@@ -132,7 +128,7 @@ Partial Public Class fmAP403
 			
 			' Inserting rows shifts the sequence numbers in column 0, so every row is renumbered.
 			For j = 1 To fgTmp.Rows - 1
-				fgTmp.Item(j, 0) = j
+				fgTmp.Item(j, FGTMP_ListNo) = j
 			Next 
 		End If
 		

@@ -11,11 +11,11 @@ Public Class fmItemNote
 
     Dim mItemNoteList As List(Of MENUNOTE)
     Public Function ShowForm(ByVal psTypeNo As String, ByRef psItemNote As String, ByRef psAddPrice As String, _
-                             Optional psITEM_AN As String = "") As Boolean
+                             Optional psItemName As String = "") As Boolean
 
         mItemNoteList = New List(Of MENUNOTE)
         mvAddPrice = 0
-        If psITEM_AN = "" Then
+        If psItemName = "" Then
             goFC.SQL = "select * from menunote where typeno = " & Val(psTypeNo) & " order by listno "
         Else
             ' The '' as Remark column means notes without "$" in this branch get price Val("") =
@@ -23,19 +23,19 @@ Public Class fmItemNote
             vSQL = "SELECT RNo, TypeNo, ListNo, ItemNote, FileDate, UpdDate, '' as Remark "
             vSQL &= " From MENUNOTE"
             vSQL &= " Where TypeNo = " & Val(psTypeNo)
-            vSQL &= "   And Remark = " & QuotStr(psITEM_AN, False)
+            vSQL &= "   And Remark = " & QuotStr(psItemName, False)
             vSQL &= " ORDER BY ListNo"
             goFC.SQL = vSQL
         End If
-        Dim mRs As FitsRS = goFC.Execute("", 0)
+        Dim lrsData As FitsRS = goFC.Execute("", 0)
         ' If no preset notes are found, the dialog is not shown and the ByRef outputs are left
         ' untouched.
-        If mRs.EOF Then
+        If lrsData.EOF Then
             Return False
         End If
 
-        Do Until mRs.EOF
-            Dim loNote As New MENUNOTE(mRs)
+        Do Until lrsData.EOF
+            Dim loNote As New MENUNOTE(lrsData)
             ' Text after the first "$" is moved into Remark and later read as the add-on price.
             ' For example, "Egg$10" gives ItemNote "Egg" and Remark "10". Without a "$", Remark
             ' keeps the value the query returned.
@@ -45,13 +45,12 @@ Public Class fmItemNote
                 loNote.ItemNote = Mid(loNote.ItemNote, 1, liPos - 1)
             End If
             mItemNoteList.Add(loNote)
-            mRs.MoveNext()
+            lrsData.MoveNext()
         Loop
 
         InitFom()
 
-        Dim dgRs As Windows.Forms.DialogResult = ShowDialog()
-        If dgRs = Windows.Forms.DialogResult.OK Then
+        If ShowDialog() = Windows.Forms.DialogResult.OK Then
             psItemNote = txtMenuNote.Text
             ' The Decimal total is converted to the String parameter.
             psAddPrice = mvAddPrice
@@ -129,7 +128,6 @@ Public Class fmItemNote
             plItem.Controls.Add(chkItemNote)
         Next
 
-        Dim liTop As Integer = plItem.Height - 148
         ' There are 48 seat buttons, 12 per row in 4 rows, each Int(796/12)=66 wide. Tag holds
         ' seat numbers 1 to 48, which are appended as "(n)".
         For i As Integer = 0 To 47
@@ -184,7 +182,6 @@ InitFom_Error:
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
-    Private mFormHeight As Integer
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         ' Cancel also drops any kept note.
         msReserve = ""
@@ -203,7 +200,6 @@ InitFom_Error:
         End If
     End Sub
 
-    Private mvTypeno As Integer
     Private Sub chkNote_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkNote.CheckedChanged
         On Error GoTo chkNote_Click_Error
         Dim chkSel As System.Windows.Forms.CheckBox = TryCast(sender, System.Windows.Forms.CheckBox)
@@ -222,10 +218,10 @@ InitFom_Error:
                 End If
             End If
         Else
-            Dim lsG As Integer
+            Dim liPos As Integer
             Dim lsC As Object
-            Dim mvNotePrice As Object
-            mvNotePrice = Val(chkSel.Tag)
+            Dim lvNotePrice As Object
+            lvNotePrice = Val(chkSel.Tag)
             If txtMenuNote.Text = "" Then
                 GoTo skipClick
             End If
@@ -243,10 +239,10 @@ InitFom_Error:
             ' end), and only its first place is removed, so "Egg" leaves "EggRoll" and a second
             ' "Egg" alone. If it is not found, for example because the text was edited by hand, the
             ' price is left unchanged.
-            lsG = InStr(1, lsT & ".", lsC)
-            If lsG >= 1 Then
-                lsT = Strings.Left(lsT, lsG - 1) & Mid(lsT, lsG + Len(lsC) - 1)
-                mvAddPrice -= mvNotePrice
+            liPos = InStr(1, lsT & ".", lsC)
+            If liPos >= 1 Then
+                lsT = Strings.Left(lsT, liPos - 1) & Mid(lsT, liPos + Len(lsC) - 1)
+                mvAddPrice -= lvNotePrice
                 If Strings.Left(lsT, 1) = "-" Then
                     txtMenuNote.Text = "-" & Mid(lsT, 3)
                 Else
@@ -268,9 +264,9 @@ chkNote_Click_Error:
 
     Private Sub cmdSeat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSeat.Click
         On Error Resume Next
-        Dim cmdSeat As System.Windows.Forms.Button
-        cmdSeat = TryCast(sender, System.Windows.Forms.Button)
-        txtMenuNote.Text = txtMenuNote.Text & "(" & cmdSeat.Tag & ")"
+        Dim btnSeat As System.Windows.Forms.Button
+        btnSeat = TryCast(sender, System.Windows.Forms.Button)
+        txtMenuNote.Text = txtMenuNote.Text & "(" & btnSeat.Tag & ")"
 
     End Sub
 
@@ -311,9 +307,6 @@ cmdKB_Click_Error:
         ErrorProc("fmItemNote_cmdKB_Click")
         Resume Next
 
-    End Sub
-
-    Private Sub chkReserve_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkReserve.CheckedChanged
     End Sub
 
     Private Sub cmdReturn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReturn.Click
@@ -381,7 +374,6 @@ cmdReturn_Click_Error:
             plItem.Controls.Add(chkItemNote)
         Next
 
-        Dim liTop As Integer = plItem.Height - 148
         For i As Integer = 0 To 47
             Dim Btn As Button
             Btn = New Button

@@ -10,7 +10,7 @@ Public Class fmProdLabel
     ''' </summary>
     Public Function ShowForm(ByVal pvTypeNo As String, ByVal pvItemName As String, ByRef pvLine1 As String, ByRef pvLine2 As String, ByRef pvLine3 As String, ByRef pvProdDate As String, ByRef pvEndDate As String) As Boolean
         ' **********************************************************************************
-        '   Parameters:    pvTypeNo -- Type of info
+        '   Parameters:    pvTypeNo -- menu category number (MENUITEM.TypeNo)
         '                  pvItemName
         '                  pvProdDate
         '                  pvEndDate
@@ -26,8 +26,6 @@ Public Class fmProdLabel
         Dim vLines As Object
         Dim SQLStr As Object
 
-        Dim strDefault1 As String = ""
-        Dim strDefault2 As String = ""
         ShowForm = False
 
         ClearForm(Me)
@@ -126,10 +124,6 @@ ErrorHandler:
         ErrorProc("InitForm:")
         GoTo ExitSub
         Resume Next
-    End Sub
-
-    Private Sub fmBlank_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-
     End Sub
 
     Public Sub New()
