@@ -11,33 +11,32 @@ Partial Public Class fmSetAuto
 
     Public Function ShowForm(ByVal psTypeNo As String, ByVal psItemName As String, ByVal psItemType As String _
                             , ByRef pGrid As C1FlexGridClassic) As Boolean
-        '  Sets MenuItem付Sets TypeNO
+        ' The set's MenuItem name and TypeNo come in psItemName and psTypeNo.
         Dim i As Integer
         Dim vWK As String = ""
-        Dim mMenuName As String
+        Dim mPriceCap As String
         Dim vSplit() As String
         Dim mcITemPrice2 As Decimal
         Dim rsMenu As FitsRS
         Dim vSplitChar As String
         Dim mvS2ItemName As String
-        Dim mvRowNoS2ItemName As String
-        Dim vsTypeNoItemName As String
-        Dim ss As String = ""
+        Dim mvS2KPType As String
+        Dim vsItemCode As String
 
         Dim MyCtrlFlag As String
-        Dim i2 As Integer
+        Dim vExtraCopies As Integer
         Dim mvNextItem As String
-        Dim i1 As Integer
+        Dim vQty As Integer
         Dim mc As Decimal
         Dim mcS2Price As Decimal
         Dim mvItemNote As String
-        Dim mvSubItemName As String
+        Dim mvS2CtrlFlag As String
         Dim vParentType As String
         Dim vQtyData As Integer
         Dim vRowBase As Integer
         Dim j As Integer
 
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrorHandler
 
         ShowForm = False
         ' Defaults to cancelled; only the dialog clearing this flag, or a set with no level rows,
@@ -118,8 +117,7 @@ Partial Public Class fmSetAuto
             msTypeNo = psTypeNo
             msItemName = psItemName
 
-            mvItemQty = 1
-            Me.txtSetQty.Text = mvItemQty
+            Me.txtSetQty.Text = "1"
 
             ' One row per distinct CtrlFlag, ordered by CtrlFlag, so row i must line up with the
             ' i-th entry of the level rule split below; the empty columns are placeholders filled
@@ -153,10 +151,10 @@ Partial Public Class fmSetAuto
                 For i = 0 To UBound(vSplit)
                     If i <= fgItemSetLevel.Rows - 1 Then
                         If InStr(1, vSplit(i), "=") > 0 Then
-                            fgItemSetLevel.Item(i, 4) = "="
+                            fgItemSetLevel.Item(i, fgItemSetLevel_FixItem) = "="
                             vSplit(i) = Replace(vSplit(i), "=", "")
                         End If
-                        fgItemSetLevel.Item(i, 2) = ValFS(vSplit(i))
+                        fgItemSetLevel.Item(i, fgItemSetLevel_MaxItem) = ValFS(vSplit(i))
                     End If
                 Next
             End If
@@ -181,7 +179,6 @@ Partial Public Class fmSetAuto
                 mbCancel = False
             End If
 
-            mcITemPrice2 = 0
             If mbCancel = True Then
                 '取消
                 Select Case psItemType
@@ -194,7 +191,7 @@ Partial Public Class fmSetAuto
             Else
                 If fgS2Item.Rows > 1 Then
                     '合併相同品項
-                    fgS2Item.Select(1, 8, fgS2Item.Rows - 1, 8)
+                    fgS2Item.Select(1, fgS2Item_Key, fgS2Item.Rows - 1, fgS2Item_Key)
                     fgS2Item.Sort = SortSettings.flexSortStringAscending
                 End If
 
@@ -204,51 +201,51 @@ Partial Public Class fmSetAuto
 
                 '套餐處理
                 If ValFS(txtSetQty.Text) > 1 Then
-                    i1 = Convert.ToInt32(ValFS(txtSetQty.Text))
-                    mc = ValFS(pGrid.Item(pGrid.Rows - 1, 5))
-                    pGrid.Item(pGrid.Rows - 1, 3) = i1
-                    pGrid.Item(pGrid.Rows - 1, 4) = i1 * mc
+                    vQty = Convert.ToInt32(ValFS(txtSetQty.Text))
+                    mc = ValFS(pGrid.Item(pGrid.Rows - 1, FGTMP_Price))
+                    pGrid.Item(pGrid.Rows - 1, FGTMP_Qty) = vQty
+                    pGrid.Item(pGrid.Rows - 1, FGTMP_Amt) = vQty * mc
                 End If
 
                 '將S2 items 寫到grid
 
                 vSplitChar = FitsDB.goFC.Param("S2ItemCap", "")
-                vParentType = pGrid.Item(pGrid.Rows - 1, 7)
+                vParentType = pGrid.Item(pGrid.Rows - 1, FGTMP_ItemType)
                 ' An SD parent marks the set line and every sub-item with ND in column 2.
                 If vParentType = "SD" Then
-                    pGrid.Item(pGrid.Rows - 1, 2) = "ND"
+                    pGrid.Item(pGrid.Rows - 1, FGTMP_PriceCap) = "ND"
                 End If
 
                 For i = 1 To fgS2Item.Rows - 1
-                    mvS2ItemName = fgS2Item.Item(i, 1)
-                    mMenuName = ""
+                    mvS2ItemName = fgS2Item.Item(i, fgS2Item_ItemName)
+                    mPriceCap = ""
                     If vSplitChar = "Y" Then
-                        mMenuName = _T("(附)", "")
+                        mPriceCap = _T("(附)", "")
                     End If
 
                     If vParentType = "SD" Then
-                        mMenuName = "ND"
+                        mPriceCap = "ND"
                     End If
-                    i1 = Convert.ToInt32(ValFS(fgS2Item.Item(i, 7)))
-                    mcS2Price = ValFS(fgS2Item.Item(i, 2))
-                    vWK = fgS2Item.Item(i, 5)
-                    mvRowNoS2ItemName = fgS2Item.Item(i, 3)
+                    vQty = Convert.ToInt32(ValFS(fgS2Item.Item(i, fgS2Item_Qty)))
+                    mcS2Price = ValFS(fgS2Item.Item(i, fgS2Item_Price))
+                    vWK = fgS2Item.Item(i, fgS2Item_ItemType)
+                    mvS2KPType = fgS2Item.Item(i, fgS2Item_KPType)
 
-                    vsTypeNoItemName = fgS2Item.Item(i, fgS2Item_ItemCode)
+                    vsItemCode = fgS2Item.Item(i, fgS2Item_ItemCode)
                     mvItemNote = fgS2Item.Item(i, fgS2Item_ItemNote)
-                    mvSubItemName = fgS2Item.Item(i, 9)
+                    mvS2CtrlFlag = fgS2Item.Item(i, fgS2Item_CtrlFlag)
                     mcITemPrice2 = ValFS(fgS2Item.Item(i, fgS2Item_Price2))
 
-                    i2 = 0   '稍後一起給數
+                    vExtraCopies = 0   '稍後一起給數
                     ' A "稍後" item with quantity above 1 is written as one row of quantity 1 plus
                     ' extra copies; quantity 3 gives one row and 2 copies.
-                    If LeftFS(mvS2ItemName, 2) = _T("稍後", "") And i1 > 1 Then
-                        i2 = i1 - 1
-                        i1 = 1
+                    If LeftFS(mvS2ItemName, 2) = _T("稍後", "") And vQty > 1 Then
+                        vExtraCopies = vQty - 1
+                        vQty = 1
                     End If
                     ' Line amount is quantity times unit price, e.g. 2 at 15 gives 30; a "稍後" row
                     ' and each copy carry the amount of one.
-                    mc = i1 * mcS2Price
+                    mc = vQty * mcS2Price
 
                     ' Column 5 holds a code: "Q3" or "3" sets quantity data 3 and makes the row
                     ' S2, empty or "-" makes it S2, and codes starting with A, T or S are kept as
@@ -268,33 +265,32 @@ Partial Public Class fmSetAuto
                         Case "S"
                         Case Else
                     End Select
-                    mvNextItem = ""
                     ' pGrid.Tag holds a row base; column 0 gets the row count minus that base.
                     vRowBase = Convert.ToInt32(ValFS(pGrid.Tag))
                     mvNextItem = pGrid.Rows - vRowBase
                     ' The tab-separated fields fill pGrid columns in order, so adding or moving a
                     ' field shifts every later column.
                     mvNextItem = mvNextItem & vbTab & mvS2ItemName
-                    mvNextItem = mvNextItem & vbTab & mMenuName
-                    mvNextItem = mvNextItem & vbTab & i1
+                    mvNextItem = mvNextItem & vbTab & mPriceCap
+                    mvNextItem = mvNextItem & vbTab & vQty
                     mvNextItem = mvNextItem & vbTab & mc
                     mvNextItem = mvNextItem & vbTab & mcS2Price
                     mvNextItem = mvNextItem & vbTab & "1"  '數量
                     mvNextItem = mvNextItem & vbTab & vWK    'S2/AN
                     mvNextItem = mvNextItem & vbTab & msTypeNo  '父套餐項目
-                    mvNextItem = mvNextItem & vbTab & mvRowNoS2ItemName  '父套餐項目
+                    mvNextItem = mvNextItem & vbTab & mvS2KPType
                     mvNextItem = mvNextItem & vbTab & mvItemNote     '需要給 SubGrid 的備註值
                     mvNextItem = mvNextItem & vbTab
                     mvNextItem = mvNextItem & vbTab & psItemName
                     mvNextItem = mvNextItem & vbTab
-                    mvNextItem = mvNextItem & vbTab & vsTypeNoItemName
-                    mvNextItem = mvNextItem & vbTab & mvSubItemName
+                    mvNextItem = mvNextItem & vbTab & vsItemCode
+                    mvNextItem = mvNextItem & vbTab & mvS2CtrlFlag
                     mvNextItem = mvNextItem & vbTab & mcS2Price
                     mvNextItem = mvNextItem & vbTab & mcITemPrice2
                     mvNextItem = mvNextItem & vbTab & "0.01"
                     mvNextItem = mvNextItem & vbTab & _T("(附)", "")
                     ' The "原價" label is added only when the item has a nonzero second price.
-                    If ValFS(mcITemPrice2) <> 0 Then
+                    If mcITemPrice2 <> 0 Then
                         mvNextItem = mvNextItem & vbTab & _T("原價", "")
                     Else
                         mvNextItem = mvNextItem & vbTab
@@ -307,16 +303,15 @@ Partial Public Class fmSetAuto
                     If vQtyData > 0 Then
                         pGrid.RowData(pGrid.Rows - 1) = vQtyData
                     ElseIf ValFS(Me.txtSetQty.Text) = 1 Then
-                        pGrid.RowData(pGrid.Rows - 1) = ValFS(i1)
+                        pGrid.RowData(pGrid.Rows - 1) = ValFS(vQty)
                     End If
                     Select Case gvCustApp
                         Case "STL"
                             ' For STL, RowData is replaced by the quantity per set; 6 items over 3
                             ' sets gives 2.
                             If ValFS(Me.txtSetQty.Text) > 0 Then
-                                ss = "row:" & pGrid.Rows - 1 & "/" & Me.txtSetQty.Text & "/" & i1
-                                Console.WriteLine(ss)
-                                pGrid.RowData(pGrid.Rows - 1) = ValFS(i1) / ValFS(Me.txtSetQty.Text)
+                                Console.WriteLine("row:" & pGrid.Rows - 1 & "/" & Me.txtSetQty.Text & "/" & vQty)
+                                pGrid.RowData(pGrid.Rows - 1) = ValFS(vQty) / ValFS(Me.txtSetQty.Text)
                             End If
                     End Select
 
@@ -333,7 +328,7 @@ Partial Public Class fmSetAuto
 
                     ' Copies reuse the same row text and get only column 0 renumbered (row index
                     ' minus the base, as the first row) and their colours set again.
-                    For j = 1 To i2
+                    For j = 1 To vExtraCopies
                         pGrid.AddItem(mvNextItem)
                         pGrid.Item(pGrid.Rows - 1, 0) = pGrid.Rows - 1 - vRowBase
 
@@ -350,11 +345,6 @@ Partial Public Class fmSetAuto
 
                 Next
 
-                Select Case psItemType
-                    Case "MM"
-                    Case Else
-                End Select
-
                 ShowForm = True   '代表正常結帳，不用再做 Auto取消
             End If
         End If
@@ -362,7 +352,7 @@ Partial Public Class fmSetAuto
         Exit Function
 ' After ErrorProc, Resume Next carries on from the statement after the failing one, so the return
 ' value stays False unless the end of the write-out is reached.
-Err_Renamed:
+ErrorHandler:
         ErrorProc("ShowForm")
         Resume Next
     End Function

@@ -7,22 +7,22 @@ Partial Public Class fmSetAuto
     ''' picked rows from fmSetGroup instead, and only when that form has a nonzero TotalCount;
     ''' otherwise they fall through to the quantity path below.
     ''' </summary>
-    Private Sub WriteItemFG(ByVal pvIdx As Integer, Optional ByVal psItemNoe As String = "")
+    Private Sub WriteItemFG(ByVal pvIdx As Integer, Optional ByVal psItemNote As String = "")
         On Error GoTo ErrorHandler
-        Dim vItemName, vS1, vKPtype, vKPdscp, vItemNo_Level, vItemNoe_Main1 As String
-        Dim vTotQty, vPrice, vAmount As Decimal, vQty As Integer
+        Dim vS1, vKPtype, vItemType, vItemNo_Level As String
+        Dim vPrice As Decimal, vQty As Integer
 
-        Dim vModuleNo%
+        Dim vItemNo%
         Dim vItem$
-        Dim vRow, vLevel As Integer
+        Dim vRow As Integer
         ' The level prefix taken from row mvLevel feeds columns 8 and 9 of every new row.
-        vItemNo_Level = fgItemSetLevel.Item(mvLevel, 0)
+        vItemNo_Level = fgItemSetLevel.Item(mvLevel, fgItemSetLevel_CtrlFlag)
 
         If LeftFS(mKPtypeList(pvIdx).Tag, 1) = "G" And fmSetGroup.TotalCount > 0 Then
             Dim vCount As Int32
             For vRow = 1 To fmSetGroup.fgS2Item.Rows - 1
                 ' Only group rows with a positive quantity in column 7 are copied.
-                vCount = ValFS(fmSetGroup.fgS2Item(vRow, 7))
+                vCount = ValFS(fmSetGroup.fgS2Item(vRow, fgS2Item_Qty))
                 If vCount > 0 Then
                     ' Takes columns 0 through 11 of the group row as one text and appends it as a
                     ' new row. Rows are appended on every call, and nothing here removes earlier
@@ -30,18 +30,18 @@ Partial Public Class fmSetAuto
                     vItem = fmSetGroup.fgS2Item.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, vRow, 0, vRow, fgS2Item_GroupName)
                     fgS2Item.AddItem(vItem)
 
-                    ' Column 5 holds the KP description, which is replaced by "SX" for buttons
+                    ' Column 5 holds the item type, which is replaced by "SX" for buttons
                     ' whose text ends in "*NS".
                     If RightFS(mButtonList(pvIdx).Text, 3) = "*NS" Then
-                        Me.fgS2Item(Me.fgS2Item.Rows - 1, 5) = "SX"
+                        Me.fgS2Item(Me.fgS2Item.Rows - 1, fgS2Item_ItemType) = "SX"
                     End If
                 End If
             Next
             If fgS2Item.Rows > 1 Then
-                ' Selecting column 8 makes the sort order rows by level plus a zero-padded module
+                ' Selecting column 8 makes the sort order rows by level plus a zero-padded item
                 ' number. For example, "A1002" sorts before "A1010", where unpadded "A12" would
                 ' sort after "A110". The guard skips the sort when only the header row exists.
-                fgS2Item.Select(1, 8, fgS2Item.Rows - 1, 8)
+                fgS2Item.Select(1, fgS2Item_Key, fgS2Item.Rows - 1, fgS2Item_Key)
                 fgS2Item.Sort = C1.Win.C1FlexGrid.Classic.SortSettings.flexSortStringAscending
             End If
             Exit Sub
@@ -49,18 +49,18 @@ Partial Public Class fmSetAuto
         ElseIf LeftFS(mKPtypeList(pvIdx).Tag, 1) = "T" And fmSetGroup.TotalCount > 0 Then
             Dim vCount As Int32
             For vRow = 1 To fmSetGroup.fgS2Item.Rows - 1
-                vCount = ValFS(fmSetGroup.fgS2Item(vRow, 7))
+                vCount = ValFS(fmSetGroup.fgS2Item(vRow, fgS2Item_Qty))
                 If vCount > 0 Then
                     vItem = fmSetGroup.fgS2Item.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, vRow, 0, vRow, fgS2Item_GroupName)
                     fgS2Item.AddItem(vItem)
 
                     If RightFS(mButtonList(pvIdx).Text, 3) = "*NS" Then
-                        Me.fgS2Item(Me.fgS2Item.Rows - 1, 5) = "SX"
+                        Me.fgS2Item(Me.fgS2Item.Rows - 1, fgS2Item_ItemType) = "SX"
                     End If
                 End If
             Next
             If fgS2Item.Rows > 1 Then
-                fgS2Item.Select(1, 8, fgS2Item.Rows - 1, 8)
+                fgS2Item.Select(1, fgS2Item_Key, fgS2Item.Rows - 1, fgS2Item_Key)
                 fgS2Item.Sort = C1.Win.C1FlexGrid.Classic.SortSettings.flexSortStringAscending
             End If
             Exit Sub
@@ -71,7 +71,7 @@ Partial Public Class fmSetAuto
         vItem = mButtonList(pvIdx).Text
         ' Looks up the first row whose column 1 (dish name) equals the button text. The search
         ' starts after the header row.
-        vRow = Me.fgS2Item.FindRow(vItem, 1, 1)
+        vRow = Me.fgS2Item.FindRow(vItem, 1, fgS2Item_ItemName)
 
         If vRow > 0 Then
             ' Zero removes the row. Any other value, negative included, overwrites the quantity in
@@ -79,18 +79,13 @@ Partial Public Class fmSetAuto
             If vQty = 0 Then
                 Me.fgS2Item.RemoveItem(vRow)
             Else
-                vPrice = ValFS(fgS2Item(vRow, 2))
-                vAmount = vPrice * vQty
-                fgS2Item(vRow, 7) = vQty
+                fgS2Item(vRow, fgS2Item_Qty) = vQty
             End If
         ElseIf vQty > 0 Then
-            vItem = mButtonList(pvIdx).Text
-            vModuleNo = ValFS(mButtonList(pvIdx).Tag)
+            vItemNo = ValFS(mButtonList(pvIdx).Tag)
             vPrice = ValFS(mQtyTextList(pvIdx).Tag)
             vKPtype = mKPtypeList(pvIdx).Tag
-            vKPdscp = mKPtypeList(pvIdx).Text
-
-            vQty = ValFS(mQtyTextList(pvIdx).Text)  '份數
+            vItemType = mKPtypeList(pvIdx).Text
 
             Dim vKPtypeDscp As String
             ' Falls back to the raw KP type code when no description is found.
@@ -140,25 +135,25 @@ Partial Public Class fmSetAuto
             '001 z
             '----------------------------------
             vS1 = ""
-            ' Column layout is: 0 module no, 1 name, 2 price, 3 KP type, 4 "V", 5 KP description,
-            ' 6 KP type description, 7 quantity, 8 level+module, 9 level, 10 item code, 11 empty,
-            ' 12 psItemNoe, 13 Price2. Other code reads columns 2, 5, 7 and 8 by these positions.
-            vS1 = vS1 + CStr(vModuleNo) + vbTab
+            ' Column layout is: 0 item no, 1 name, 2 price, 3 KP type, 4 "V", 5 item type,
+            ' 6 KP type description, 7 quantity, 8 level+item no, 9 level, 10 item code, 11 empty,
+            ' 12 psItemNote, 13 Price2. Other code reads columns 2, 5, 7 and 8 by these positions.
+            vS1 = vS1 + CStr(vItemNo) + vbTab
             vS1 += vItem + vbTab
             vS1 += CStr(vPrice) + vbTab
             vS1 += vKPtype + vbTab
 
             vS1 += "V" + vbTab
-            vS1 += vKPdscp + vbTab + vKPtypeDscp + vbTab
+            vS1 += vItemType + vbTab + vKPtypeDscp + vbTab
 
             vS1 = vS1 & vQty & vbTab
-            ' For example, level "B" with module 5 gives "B005".
-            vS1 = vS1 & vItemNo_Level & FormatFS(vModuleNo, "000") & vbTab    'LEVEL1+Subclass
+            ' For example, level "B" with item number 5 gives "B005".
+            vS1 = vS1 & vItemNo_Level & FormatFS(vItemNo, "000") & vbTab    'LEVEL1+Subclass
             vS1 = vS1 & vItemNo_Level & vbTab
             vS1 = vS1 & vItemCode & vbTab
             vS1 = vS1 & "" & vbTab
 
-            vS1 = vS1 & psItemNoe & vbTab                              '001
+            vS1 = vS1 & psItemNote & vbTab                              '001
             vS1 = vS1 & vPrice2
 
             ' Appended at the end. Unlike the group path, this path does not re-sort.
@@ -181,31 +176,31 @@ ErrorHandler:
     ''' removed (pbMinus) or given another row with quantity 1, so each portion is kept as a
     ''' separate line.
     ''' </summary>
-    Private Sub WriteItemFG_Split(ByVal pvIdx As Integer, Optional ByVal psItemNoe As String = "", Optional ByVal pbMinus As Boolean = False)
+    Private Sub WriteItemFG_Split(ByVal pvIdx As Integer, Optional ByVal psItemNote As String = "", Optional ByVal pbMinus As Boolean = False)
         On Error GoTo ErrorHandler
-        Dim vItemName, vS1, vKPtype, vKPdscp, vItemNo_Level, vItemNoe_Main1 As String
-        Dim vTotQty, vPrice, vAmount As Decimal, vQty As Integer
+        Dim vS1, vKPtype, vItemType, vItemNo_Level As String
+        Dim vPrice As Decimal, vQty As Integer
 
-        Dim vModuleNo%
+        Dim vItemNo%
         Dim vItem$
-        Dim vRow, vLevel As Integer
-        vItemNo_Level = fgItemSetLevel.Item(mvLevel, 0)
+        Dim vRow As Integer
+        vItemNo_Level = fgItemSetLevel.Item(mvLevel, fgItemSetLevel_CtrlFlag)
 
         If LeftFS(mKPtypeList(pvIdx).Tag, 1) = "G" And fmSetGroup.TotalCount > 0 Then
             Dim vCount As Int32
             For vRow = 1 To fmSetGroup.fgS2Item.Rows - 1
-                vCount = ValFS(fmSetGroup.fgS2Item(vRow, 7))
+                vCount = ValFS(fmSetGroup.fgS2Item(vRow, fgS2Item_Qty))
                 If vCount > 0 Then
                     vItem = fmSetGroup.fgS2Item.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, vRow, 0, vRow, fgS2Item_GroupName)
                     fgS2Item.AddItem(vItem)
 
                     If RightFS(mButtonList(pvIdx).Text, 3) = "*NS" Then
-                        Me.fgS2Item(Me.fgS2Item.Rows - 1, 5) = "SX"
+                        Me.fgS2Item(Me.fgS2Item.Rows - 1, fgS2Item_ItemType) = "SX"
                     End If
                 End If
             Next
             If fgS2Item.Rows > 1 Then
-                fgS2Item.Select(1, 8, fgS2Item.Rows - 1, 8)
+                fgS2Item.Select(1, fgS2Item_Key, fgS2Item.Rows - 1, fgS2Item_Key)
                 fgS2Item.Sort = C1.Win.C1FlexGrid.Classic.SortSettings.flexSortStringAscending
             End If
             Exit Sub
@@ -213,18 +208,18 @@ ErrorHandler:
         ElseIf LeftFS(mKPtypeList(pvIdx).Tag, 1) = "T" And fmSetGroup.TotalCount > 0 Then
             Dim vCount As Int32
             For vRow = 1 To fmSetGroup.fgS2Item.Rows - 1
-                vCount = ValFS(fmSetGroup.fgS2Item(vRow, 7))
+                vCount = ValFS(fmSetGroup.fgS2Item(vRow, fgS2Item_Qty))
                 If vCount > 0 Then
                     vItem = fmSetGroup.fgS2Item.Cell(C1.Win.C1FlexGrid.Classic.CellPropertySettings.flexcpText, vRow, 0, vRow, fgS2Item_GroupName)
                     fgS2Item.AddItem(vItem)
 
                     If RightFS(mButtonList(pvIdx).Text, 3) = "*NS" Then
-                        Me.fgS2Item(Me.fgS2Item.Rows - 1, 5) = "SX"
+                        Me.fgS2Item(Me.fgS2Item.Rows - 1, fgS2Item_ItemType) = "SX"
                     End If
                 End If
             Next
             If fgS2Item.Rows > 1 Then
-                fgS2Item.Select(1, 8, fgS2Item.Rows - 1, 8)
+                fgS2Item.Select(1, fgS2Item_Key, fgS2Item.Rows - 1, fgS2Item_Key)
                 fgS2Item.Sort = C1.Win.C1FlexGrid.Classic.SortSettings.flexSortStringAscending
             End If
             Exit Sub
@@ -233,7 +228,7 @@ ErrorHandler:
         vQty = ValFS(mQtyTextList(pvIdx).Text)
 
         vItem = mButtonList(pvIdx).Text
-        vRow = Me.fgS2Item.FindRow(vItem, 1, 1)
+        vRow = Me.fgS2Item.FindRow(vItem, 1, fgS2Item_ItemName)
 
         If vRow > 0 Then
             ' The quantity text is ignored here. With several rows of the same name, FindRow
@@ -241,11 +236,10 @@ ErrorHandler:
             If pbMinus Then
                 Me.fgS2Item.RemoveItem(vRow)
             Else
-                vItem = mButtonList(pvIdx).Text '品名
-                vModuleNo = ValFS(mButtonList(pvIdx).Tag)
+                vItemNo = ValFS(mButtonList(pvIdx).Tag)
                 vPrice = ValFS(mQtyTextList(pvIdx).Tag)   '單價
                 vKPtype = mKPtypeList(pvIdx).Tag
-                vKPdscp = mKPtypeList(pvIdx).Text
+                vItemType = mKPtypeList(pvIdx).Text
                 '要分開來的帳
                 vQty = 1
 
@@ -289,21 +283,21 @@ ErrorHandler:
                 '----------------------------------
 
                 vS1 = ""
-                vS1 = vS1 + CStr(vModuleNo) + vbTab
+                vS1 = vS1 + CStr(vItemNo) + vbTab
                 vS1 += vItem + vbTab
                 vS1 += CStr(vPrice) + vbTab
                 vS1 += vKPtype + vbTab
 
                 vS1 += "V" + vbTab
-                vS1 += vKPdscp + vbTab + vKPtypeDscp + vbTab
+                vS1 += vItemType + vbTab + vKPtypeDscp + vbTab
 
                 vS1 = vS1 & vQty & vbTab
-                vS1 = vS1 & vItemNo_Level & FormatFS(vModuleNo, "000") & vbTab    'LEVEL1+Subclass
+                vS1 = vS1 & vItemNo_Level & FormatFS(vItemNo, "000") & vbTab    'LEVEL1+Subclass
                 vS1 = vS1 & vItemNo_Level & vbTab
                 vS1 = vS1 & vItemCode & vbTab
                 vS1 = vS1 & "" & vbTab
 
-                vS1 = vS1 & psItemNoe & vbTab                              '001
+                vS1 = vS1 & psItemNote & vbTab                              '001
                 vS1 = vS1 & vPrice2
 
                 ' The added row has the same name, so later lookups still find the earliest row
@@ -313,13 +307,10 @@ ErrorHandler:
             End If
         ElseIf vQty > 0 Then
 
-            vItem = mButtonList(pvIdx).Text '品名
-            vModuleNo = ValFS(mButtonList(pvIdx).Tag)
+            vItemNo = ValFS(mButtonList(pvIdx).Tag)
             vPrice = ValFS(mQtyTextList(pvIdx).Tag)   '單價
             vKPtype = mKPtypeList(pvIdx).Tag
-            vKPdscp = mKPtypeList(pvIdx).Text
-
-            vQty = ValFS(mQtyTextList(pvIdx).Text)  '份數
+            vItemType = mKPtypeList(pvIdx).Text
 
             Dim vKPtypeDscp As String
             If Not bmADODB.GetCodeDscp("KPTYPE", vKPtype, vKPtypeDscp, "", Nothing) Then
@@ -361,22 +352,22 @@ ErrorHandler:
             '----------------------------------
 
             vS1 = ""
-            vS1 = vS1 + CStr(vModuleNo) + vbTab
+            vS1 = vS1 + CStr(vItemNo) + vbTab
             vS1 += vItem + vbTab
             vS1 += CStr(vPrice) + vbTab
             vS1 += vKPtype + vbTab
 
             vS1 += "V" + vbTab
-            vS1 += vKPdscp + vbTab + vKPtypeDscp + vbTab
+            vS1 += vItemType + vbTab + vKPtypeDscp + vbTab
 
 
             vS1 = vS1 & vQty & vbTab
-            vS1 = vS1 & vItemNo_Level & FormatFS(vModuleNo, "000") & vbTab    'LEVEL1+Subclass
+            vS1 = vS1 & vItemNo_Level & FormatFS(vItemNo, "000") & vbTab    'LEVEL1+Subclass
             vS1 = vS1 & vItemNo_Level & vbTab
             vS1 = vS1 & vItemCode & vbTab
             vS1 = vS1 & "" & vbTab
 
-            vS1 = vS1 & psItemNoe & vbTab                              '001
+            vS1 = vS1 & psItemNote & vbTab                              '001
             vS1 = vS1 & vPrice2
 
             Me.fgS2Item.AddItem(vS1)

@@ -36,13 +36,12 @@ Partial Public Class fmSetAuto
 
         Dim sItemCode As String
         Dim sImgFile As String
-        Dim sRemark As String
         Dim vGroupKey
         Dim arrGroup
         Dim dPrice1 As Decimal
 
         rsTmp = goFC.Execute(vSQL)
-        Dim GCtrlFlag As String = ""
+        Dim sGroupWhere As String = ""
         ' When no GP group row matches, a row whose KPType starts with T is tried with the same
         ' filters.
         If rsTmp.EOF Then
@@ -67,7 +66,7 @@ Partial Public Class fmSetAuto
             vGroupKey = Mid("" & rsTmp!KPtype, 2)
             dPrice1 = ValFS("" & rsTmp!Price1)
             If vGroupKey = "" Then Exit Function
-            GCtrlFlag = " Where TypeNo = " & ValFS(vGroupKey)
+            sGroupWhere = " Where TypeNo = " & ValFS(vGroupKey)
         Else
             vGroupKey = "" & rsTmp!ItemName
             dPrice1 = ValFS("" & rsTmp!Price1)
@@ -75,19 +74,19 @@ Partial Public Class fmSetAuto
             ' match, so "A/B" lists items whose CtrlFlag contains A or B. The first match written
             ' takes no OR, and a name with no piece returns False as a bare "T" does.
             arrGroup = Split(vGroupKey, "/")
-            GCtrlFlag = " Where CtrlFlag <> '' AND ( "
+            sGroupWhere = " Where CtrlFlag <> '' AND ( "
             For i = 0 To UBound(arrGroup)
                 If arrGroup(i) <> "" Then
-                    If GCtrlFlag.EndsWith("( ") Then
-                        GCtrlFlag = GCtrlFlag + " CtrlFlag like " & QuotStr("%" & arrGroup(i) & "%", False) & " "
+                    If sGroupWhere.EndsWith("( ") Then
+                        sGroupWhere = sGroupWhere + " CtrlFlag like " & QuotStr("%" & arrGroup(i) & "%", False) & " "
                     Else
-                        GCtrlFlag = GCtrlFlag + " OR CtrlFlag like " & QuotStr("%" & arrGroup(i) & "%", False) & " "
+                        sGroupWhere = sGroupWhere + " OR CtrlFlag like " & QuotStr("%" & arrGroup(i) & "%", False) & " "
                     End If
                 End If
             Next
-            If GCtrlFlag.EndsWith("( ") Then Exit Function
+            If sGroupWhere.EndsWith("( ") Then Exit Function
 
-            GCtrlFlag = GCtrlFlag & " ) "
+            sGroupWhere = sGroupWhere & " ) "
 
         End If
 
@@ -119,7 +118,7 @@ Partial Public Class fmSetAuto
 
         vSQL = "SELECT *  "
         vSQL = vSQL + " From MENUITEM "
-        vSQL = vSQL + GCtrlFlag
+        vSQL = vSQL + sGroupWhere
         vSQL = vSQL + " order by CtrlFlag, TypeNO, itemNo "
 
         rsTmp = goFC.Execute(vSQL)
@@ -157,7 +156,6 @@ Partial Public Class fmSetAuto
 
             sItemName = "" & rsTmp!ItemName
             nItemNo = ValFS("" & rsTmp!ItemNo)
-            sRemark = "" & rsTmp!Remark
             sItemCode = "" & rsTmp!ItemCode
             sImgFile = "" & rsTmp!ImgFile
             ' A price code picks the column: 0.01, 0.02 and 0.03 choose Price1, Price2 and Price3,
@@ -195,9 +193,9 @@ Partial Public Class fmSetAuto
             If fgS2Item.Rows > 1 Then
                 ' Shows the quantity already ordered, taken from column 7 of the first grid row
                 ' whose column 1 matches the item name.
-                iRow = fgS2Item.FindRow(sItemName, 1, 1)
+                iRow = fgS2Item.FindRow(sItemName, 1, fgS2Item_ItemName)
                 If iRow >= 1 Then
-                    mQtyTextList.Item(i2).Text = fgS2Item.Item(iRow, 7)
+                    mQtyTextList.Item(i2).Text = fgS2Item.Item(iRow, fgS2Item_Qty)
                 End If
             End If
 
@@ -247,7 +245,7 @@ SKIP_SET_COLOR:
                 ' row so the search does not start past the grid.
                 iRow = fgS2Item.FindRow(sItemName, 1, fgS2Item_GroupName)
                 While iRow > 0
-                    iSumQty += ValFS(fgS2Item.Item(iRow, 7))
+                    iSumQty += ValFS(fgS2Item.Item(iRow, fgS2Item_Qty))
                     If iRow = fgS2Item.Rows - 1 Then
                         Exit While
                     End If
@@ -266,6 +264,4 @@ ErrHand:
         ErrorProc("fmSetAuto_DisplayGroup")
     End Function
 
-#Region "Windows Form Designer generated code "
-#End Region
 End Class

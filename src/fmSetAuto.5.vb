@@ -15,7 +15,7 @@ Partial Public Class fmSetAuto
 		On Error GoTo ErrHand
 		Dim J, I, iSeq, iFirstItemNo, iItemNo As Integer
 		Dim tmpRs As FitsRS
-        Dim vCat, vSearchStr As String
+        Dim vItemCode, vSearchStr As String
         vSearchStr = ""
         Dim vRemark As String
 		vRemark = ""
@@ -36,8 +36,8 @@ Partial Public Class fmSetAuto
 		If mvLevel < 0 Or mvLevel >= fgItemSetLevel.Rows Then Exit Function
 		
 		Dim vCtrlFlag, vPageEvent As String
-        Dim vPageData As Object
-        vCtrlFlag = fgItemSetLevel.Item(mvLevel, 0)
+        Dim vImgFile As String
+        vCtrlFlag = fgItemSetLevel.Item(mvLevel, fgItemSetLevel_CtrlFlag)
 		If pvChangePage = "" Then
 			vPageEvent = ""
 		Else
@@ -45,10 +45,9 @@ Partial Public Class fmSetAuto
 		End If
         ' When column 1 of the level row is 1 and column 3 is filled, the level is shown as groups
         ' from cmdNext.Tag instead. This path also returns False.
-        If bmBase.ValFS(fgItemSetLevel.Item(mvLevel, 1)) = 1 Then
-            If fgItemSetLevel.Item(mvLevel, 3) <> "" Then
-                vPageData = bmBase.ValFS(Me.cmdNext.Tag)
-                DisplayGroup(vPageData, vCtrlFlag, vPageEvent)
+        If bmBase.ValFS(fgItemSetLevel.Item(mvLevel, fgItemSetLevel_Count)) = 1 Then
+            If fgItemSetLevel.Item(mvLevel, fgItemSetLevel_Type) <> "" Then
+                DisplayGroup(bmBase.ValFS(Me.cmdNext.Tag), vCtrlFlag, vPageEvent)
                 GoTo CloseRS
             End If
 		End If
@@ -111,8 +110,7 @@ Partial Public Class fmSetAuto
                         Exit For
                     End If
                 Next
-                vSearchStr = bmBase.ValFS(mButtonList(I).Tag)
-                Me.cmdPageUP.Tag = CDbl(vSearchStr) - I
+                Me.cmdPageUP.Tag = bmBase.ValFS(mButtonList(I).Tag) - I
             Case Else
                 iFirstItemNo = 0
         End Select
@@ -149,8 +147,8 @@ Partial Public Class fmSetAuto
         tmpRs = FitsDB.goFC.Execute(bmADODB.vSQL, 0)
         Do Until tmpRs.EOF
             iItemNo = bmBase.ValFS(tmpRs("ItemNo") & "")
-            vCat = tmpRs("ItemCode") & ""
-            vPageEvent = tmpRs("ImgFile") & ""
+            vItemCode = tmpRs("ItemCode") & ""
+            vImgFile = tmpRs("ImgFile") & ""
 			' The first row read sets the page origin. The origin is then pulled back to the start
 			' of its block of six, and blocks begin at 1, 7, 13 and so on. Each item goes to slot
 			' ItemNo minus that block start. With a first item of 15 the start is 15 - (14 Mod 6)
@@ -174,7 +172,6 @@ Partial Public Class fmSetAuto
                 If tmpRs.EOF Then Exit Do
 
                 vSearchStr = tmpRs("ItemName") & ""
-                iItemNo = bmBase.ValFS(tmpRs("ItemNo") & "")
                 vRemark = tmpRs("Remark") & ""
 
                 Dim tmpPrice1 As Decimal = bmBase.ValFS(tmpRs("Price1") & "")
@@ -201,10 +198,10 @@ Partial Public Class fmSetAuto
                 ' An ImgFile starting with "&" is handed to TransLateColor with LightGreen.
                 ' Otherwise the ItemCode letter picks a fixed colour, and any other code takes the
                 ' item-name label's colour.
-                If bmBase.LeftFS(vPageEvent, 1) = "&" Then
-                    mButtonList.Item(I).BackColor = bmBase.TransLateColor(vPageEvent, Color.LightGreen)
+                If bmBase.LeftFS(vImgFile, 1) = "&" Then
+                    mButtonList.Item(I).BackColor = bmBase.TransLateColor(vImgFile, Color.LightGreen)
                 Else
-                    Select Case vCat
+                    Select Case vItemCode
                         Case "R"
                             mButtonList.Item(I).BackColor = Color.Red
                         Case "G"
@@ -301,16 +298,16 @@ Partial Public Class fmSetAuto
                 ' the set default. The search starts at row 1, matches column 1 against the item
                 ' name and takes column 7.
                 If fgS2Item.Rows > 1 Then
-                    J = fgS2Item.FindRow(vSearchStr, 1, 1)
+                    J = fgS2Item.FindRow(vSearchStr, 1, fgS2Item_ItemName)
                     If J >= 1 Then
-                        mQtyTextList.Item(I).Text = fgS2Item.Item(J, 7)
+                        mQtyTextList.Item(I).Text = fgS2Item.Item(J, fgS2Item_Qty)
                     End If
                 End If
 
-                If bmBase.LeftFS(vPageEvent, 1) = "&" Then
-                    mButtonList.Item(I).BackColor = bmBase.TransLateColor(vPageEvent, Color.LightGreen)
+                If bmBase.LeftFS(vImgFile, 1) = "&" Then
+                    mButtonList.Item(I).BackColor = bmBase.TransLateColor(vImgFile, Color.LightGreen)
                 Else
-                    Select Case vCat
+                    Select Case vItemCode
                         Case "R"
                             mButtonList.Item(I).BackColor = Color.Red
                         Case "G"
@@ -339,7 +336,7 @@ Partial Public Class fmSetAuto
                     iQty = 0
                     J = fgS2Item.FindRow(vSearchStr, 1, fgS2Item_GroupName)
                     Do While J > 0
-                        iQty = CInt(iQty + bmBase.ValFS(fgS2Item.Item(J, 7)))
+                        iQty = CInt(iQty + bmBase.ValFS(fgS2Item.Item(J, fgS2Item_Qty)))
                         If J = fgS2Item.Rows - 1 Then Exit Do
                         J = fgS2Item.FindRow(vSearchStr, J + 1, fgS2Item_GroupName)
                     Loop

@@ -3,20 +3,6 @@ Imports C1.Win.C1FlexGrid
 Partial Public Class fmSetAuto
     Inherits System.Windows.Forms.Form
 
-    ' Columns of fgItemSetLevel, as FGLoad's query in ShowForm fills them (the type mark "G"/"T" goes in 3).
-    Private Enum ColItemSetLevel
-        PItemGp = 0
-        Type = 1
-        ItemMaxQty = 2
-        ItemQty = 3
-    End Enum
-
-    ' Columns of fgS2Item, as AddFixedItem and WriteItemFG write them.
-    Private Enum ColS2Item
-        ItemQty = 7
-        ItemGpNo = 9
-    End Enum
-
     ''*********************************************************
     Private Function MaxItemCheck(ByVal pvQty As Integer, ByRef pbNextPage As Boolean) As Boolean
         On Error GoTo ErrorHandler
@@ -27,8 +13,8 @@ Partial Public Class fmSetAuto
         MaxItemCheck = False
         pbNextPage = False
 
-        lmClass = fgItemSetLevel(mvLevel, ColItemSetLevel.PItemGp)
-        lmMaxItem = ValFS(fgItemSetLevel(mvLevel, ColItemSetLevel.ItemMaxQty))
+        lmClass = fgItemSetLevel(mvLevel, fgItemSetLevel_CtrlFlag)
+        lmMaxItem = ValFS(fgItemSetLevel(mvLevel, fgItemSetLevel_MaxItem))
 
         '若無上限管制，則不檢查
         If lmMaxItem <= 0 Then
@@ -39,11 +25,11 @@ Partial Public Class fmSetAuto
         '計算前面項次所佔總份數 intTotalNow
         intTotalNow = 0
         For i = 0 To fgS2Item.Rows - 1
-            If lmClass = fgS2Item(i, ColS2Item.ItemGpNo) Then
-                intTotalNow = intTotalNow + ValFS(fgS2Item(i, ColS2Item.ItemQty))
+            If lmClass = fgS2Item(i, fgS2Item_CtrlFlag) Then
+                intTotalNow = intTotalNow + ValFS(fgS2Item(i, fgS2Item_Qty))
             End If
         Next
-        lmMaxItem = ValFS(fgItemSetLevel(mvLevel, ColItemSetLevel.ItemMaxQty))
+        lmMaxItem = ValFS(fgItemSetLevel(mvLevel, fgItemSetLevel_MaxItem))
 
         If lmMaxItem > 0 Then
             '有上限管制，須看是item-level的管制還是set-level的管制
@@ -82,8 +68,8 @@ ErrorHandler:
         MaxItemCheck_STL = False
         pbNextPage = False
 
-        lmClass = fgItemSetLevel(mvLevel, ColItemSetLevel.PItemGp)
-        lmMaxItem = ValFS(fgItemSetLevel(mvLevel, ColItemSetLevel.ItemMaxQty))
+        lmClass = fgItemSetLevel(mvLevel, fgItemSetLevel_CtrlFlag)
+        lmMaxItem = ValFS(fgItemSetLevel(mvLevel, fgItemSetLevel_MaxItem))
 
         '若無上限管制，則不檢查
         If lmMaxItem <= 0 Then
@@ -94,11 +80,11 @@ ErrorHandler:
         '計算前面項次所佔總份數 intTotalNow
         intTotalNow = 0
         For i = 0 To fgS2Item.Rows - 1
-            If lmClass = fgS2Item(i, ColS2Item.ItemGpNo) Then
-                intTotalNow = intTotalNow + ValFS(fgS2Item(i, ColS2Item.ItemQty))
+            If lmClass = fgS2Item(i, fgS2Item_CtrlFlag) Then
+                intTotalNow = intTotalNow + ValFS(fgS2Item(i, fgS2Item_Qty))
             End If
         Next
-        lmMaxItem = ValFS(fgItemSetLevel(mvLevel, ColItemSetLevel.ItemMaxQty))
+        lmMaxItem = ValFS(fgItemSetLevel(mvLevel, fgItemSetLevel_MaxItem))
 
         If lmMaxItem > 0 Then
             '有上限管制，須看是item-level的管制還是set-level的管制
@@ -139,8 +125,8 @@ ErrorHandler:
         ' Runs backwards because RemoveItem(i) shifts the rows below it. Walking down from the end
         ' keeps the remaining lower indexes valid.
         For i = (fgItemSetLevel.Rows - 1) To 0 Step -1
-            If CInt(ValFS(fgItemSetLevel(i, ColItemSetLevel.Type))) = 1 Then
-                lmGrp = fgItemSetLevel(i, ColItemSetLevel.PItemGp)
+            If CInt(ValFS(fgItemSetLevel(i, fgItemSetLevel_Count))) = 1 Then
+                lmGrp = fgItemSetLevel(i, fgItemSetLevel_CtrlFlag)
                 vSQL = "SELECT *  "
                 vSQL = vSQL & " From MENUITEM "
                 vSQL = vSQL & " WHERE ( TypeNo = " & ValFS(msTypeNo)
@@ -168,10 +154,10 @@ ErrorHandler:
                     lmPrice2 = lmRS("Price2") & ""
 
                     If LeftFS(lmItmeType, 1) = "G" Then
-                        fgItemSetLevel(i, ColItemSetLevel.ItemQty) = "G"
+                        fgItemSetLevel(i, fgItemSetLevel_Type) = "G"
                         Continue For
                     ElseIf LeftFS(lmType, 1) = "T" Then
-                        fgItemSetLevel(i, ColItemSetLevel.ItemQty) = "T"
+                        fgItemSetLevel(i, fgItemSetLevel_Type) = "T"
                         Continue For
                     Else
                         If Not GetCodeDscp("KPTYPE", lmType, lmTypeDscp, "", Nothing) Then
@@ -180,7 +166,7 @@ ErrorHandler:
                         End If
                         Select Case lmItmeType
                             Case "Q0"
-                                fgItemSetLevel(i, ColItemSetLevel.ItemQty) = ""
+                                fgItemSetLevel(i, fgItemSetLevel_Type) = ""
                                 Continue For
                             Case ""
                                 ' The quantity is the set count times the multiplier in ItemType.
@@ -279,17 +265,17 @@ ErrorHandler:
         vSQL = vSQL & " Or CodeType = 'ALL' "
         Dim lmVal As Boolean
         Dim rsRight As FitsRS
-        Dim lmUser, lmCode As Object
+        Dim lmFlag, lmCode As Object
         rsRight = goFC.Execute(vSQL, 0)
         ' With no rights rows, chkOrderS2 keeps its current Enabled state.
         If rsRight.EOF Then Exit Sub
 
         While Not rsRight.EOF
             lmCode = rsRight("Code") & ""
-            lmUser = rsRight("Dscp") & ""
+            lmFlag = rsRight("Dscp") & ""
             ' Only V or X in Dscp grants or denies a right. Any other value is skipped and leaves
             ' the setting unchanged.
-            Select Case lmUser
+            Select Case lmFlag
                 Case "v", "V"
                     lmVal = True
                 Case "x", "X"

@@ -61,12 +61,12 @@ ErrProc:
         Dim i As Integer
 
         '   定義臨時變數
-        Dim sKPtype As String
+        Dim sSelectFlag As String
 
         Dim vTotalQty As Integer
 
         '   先檢查數量
-        If fgItemSetLevel.Item(mvLevel, 4) = "=" Then
+        If fgItemSetLevel.Item(mvLevel, fgItemSetLevel_FixItem) = "=" Then
             Dim v As Boolean = False
             Call MaxItemCheck(0, v)
             If Not v Then
@@ -91,8 +91,8 @@ ErrProc:
             ' When second portions are ordered, "F" rows are dropped before totalling. The loop
             ' runs backwards so removals do not skip rows.
             For i = fgS2Item.Rows - 1 To 1 Step -1
-                sKPtype = fgS2Item.Item(i, 4)
-                If sKPtype = "F" Then
+                sSelectFlag = fgS2Item.Item(i, fgS2Item_SELECTFLAG)
+                If sSelectFlag = "F" Then
                     fgS2Item.RemoveItem(i)
                 End If
             Next
@@ -102,11 +102,11 @@ ErrProc:
         vTotalQty = 0
         ' Any "F" row still left is turned into "V" so it is counted with the rest.
         For i = 1 To fgS2Item.Rows - 1
-            If fgS2Item.Item(i, 4) = "F" Then
-                fgS2Item(i, 4) = "V"
+            If fgS2Item.Item(i, fgS2Item_SELECTFLAG) = "F" Then
+                fgS2Item(i, fgS2Item_SELECTFLAG) = "V"
             End If
-            If fgS2Item.Item(i, 4) = "V" Then
-                vTotalQty = vTotalQty + ValFS(fgS2Item.Item(i, 7))
+            If fgS2Item.Item(i, fgS2Item_SELECTFLAG) = "V" Then
+                vTotalQty = vTotalQty + ValFS(fgS2Item.Item(i, fgS2Item_Qty))
             End If
         Next
 
@@ -173,7 +173,7 @@ ErrProc:
         Dim sMsg As String = ""
 
         '   檢查必選數量
-        If fgItemSetLevel.Item(mvLevel, 4) = "=" Then
+        If fgItemSetLevel.Item(mvLevel, fgItemSetLevel_FixItem) = "=" Then
             Dim v As Boolean = False
             Call MaxItemCheck(0, v)
             If Not v Then
@@ -239,7 +239,7 @@ ErrProc:
         '   計算目前的層級
         Dim vGroupNo As String
         Dim sNote As String
-        vGroupNo = fgItemSetLevel(mvLevel, 0)
+        vGroupNo = fgItemSetLevel(mvLevel, fgItemSetLevel_CtrlFlag)
         sNote = ""
 
         '   判斷是選取Group/Type/還是Item
@@ -247,12 +247,10 @@ ErrProc:
         If LeftFS(CStr(mKPtypeList(vIndex).Tag), 1) = "G" Then
             '   點選Group
             '   在彈出組合列表（容許數量）
-            Dim ff As Boolean
             ' The first letter of the KPtype tag picks the branch: "G" group popup, "T" type
             ' popup, "-" item not on sale, anything else a single item. A False return from the
             ' popup leaves everything unchanged.
-            ff = fmSetGroup.ShowForm(CStr(mButtonList(vIndex).Tag), mButtonList(vIndex).Text, CStr(mKPtypeList(vIndex).Tag), CDec(mQtyTextList(vIndex).Tag), vGroupNo, fgS2Item)
-            If ff = False Then GoTo ExitProc
+            If fmSetGroup.ShowForm(CStr(mButtonList(vIndex).Tag), mButtonList(vIndex).Text, CStr(mKPtypeList(vIndex).Tag), CDec(mQtyTextList(vIndex).Tag), vGroupNo, fgS2Item) = False Then GoTo ExitProc
             vNumber = fmSetGroup.TotalCount
 
             mQtyTextList(vIndex).Text = ""
@@ -295,26 +293,20 @@ ErrProc:
                 '   點選Item
                 If ValFS(mQtyTextList(vIndex).Text) = 0 Or msAddS2ItemSplit = "Y" Then
                     Dim sItemName As String = mButtonList(vIndex).Text
-                    Dim Record1 As FitsRS
+                    Dim rsNote As FitsRS
                     vSQL = "SELECT ItemNote, '' as Remark "
                     vSQL = vSQL & " From MENUNOTE"
                     vSQL = vSQL & " Where TypeNo = 1001 "
                     vSQL = vSQL & "   And Remark = " & QuotStr(sItemName, False)
                     vSQL = vSQL & " ORDER BY ListNo"
-                    Record1 = goFC.Execute(vSQL, 0)
-                    If Record1.EOF Then
-
-                    Else
+                    rsNote = goFC.Execute(vSQL, 0)
+                    If Not rsNote.EOF Then
                         If Not fmItemNote.ShowForm("1001", sNote, ss, sItemName) Then
                             sNote = ""
                         End If
                     End If
 
                 End If
-
-                ' The slot index is taken again from the button name before the quantity is
-                ' updated.
-                vIndex = ValFS(RightFS(obj.Name, 2)) - 1
 
                 '   檢查必選、選1money
                 If ValFS(txtSetQty.Text) > 5 Then
@@ -395,19 +387,13 @@ ErrProc:
         Dim obj As TextBox = TryCast(sender, TextBox)
 
         Dim iIdx As Integer
-        Dim sIdx As String
-        sIdx = RightFS(obj.Name, 2)
-        iIdx = CInt(ValFS(sIdx)) - 1
+        iIdx = CInt(ValFS(RightFS(obj.Name, 2))) - 1
 
         '   檢查數量
         Dim iNum As Integer
         iNum = ValFS(mQtyTextList(iIdx).Text)
         ' A tap on an empty or zero box does nothing. Only chosen slots can be reduced.
         If iNum <= 0 Then GoTo ExitProc
-
-        '   計算目前的層級
-        Dim vGroupNo As String
-        vGroupNo = fgItemSetLevel(mvLevel, 0)
 
         '   判斷是選取Group/Type/還是Item
         '   KPtype
@@ -436,7 +422,7 @@ ErrProc:
                     End If
                 Next
                 '   數量欄清成0
-                mQtyTextList(iIdx).Text = CStr(0)
+                mQtyTextList(iIdx).Text = "0"
             End If
         Else
             '   最新的一項
@@ -496,8 +482,7 @@ ErrProc:
 
         '   定義內部變數
         Dim i As Integer
-        Dim sMsg As String = ""
-        Dim sKPtype As String = ""
+        Dim sSelectFlag As String = ""
 
         Dim vQty As Integer
         vQty = ValFS(txtSetQty.Text)
@@ -513,11 +498,11 @@ ErrProc:
         ' quantity. The loop runs backwards because of RemoveItem.
         For i = fgS2Item.Rows - 1 To 1 Step -1
             '   計算每次數量
-            sKPtype = fgS2Item.Item(i, 4)
+            sSelectFlag = fgS2Item.Item(i, fgS2Item_SELECTFLAG)
 
-            If sKPtype = "F" Then
+            If sSelectFlag = "F" Then
                 '   "F"表示超過數量，必須容許補足數量
-                fgS2Item(i, 7) = ValFS(txtSetQty.Text)
+                fgS2Item(i, fgS2Item_Qty) = ValFS(txtSetQty.Text)
             Else
                 fgS2Item.RemoveItem(i)
             End If
@@ -540,8 +525,7 @@ ErrProc:
         On Error GoTo ErrProc
 
         '   定義內部變數
-        Dim sMsg As String = ""
-        Dim sKPtype As String = ""
+        Dim sSelectFlag As String = ""
         Dim i As Integer
         Dim vQty As Integer
 
@@ -556,11 +540,11 @@ ErrProc:
         '   但這時LEVEL為０，故無需計算每層數量百份比
 
         For i = fgS2Item.Rows - 1 To 1 Step -1
-            sKPtype = fgS2Item.Item(i, 4)
+            sSelectFlag = fgS2Item.Item(i, fgS2Item_SELECTFLAG)
 
-            If sKPtype = "F" Then
+            If sSelectFlag = "F" Then
                 '   "F"表示超過數量，必須容許補足數量
-                fgS2Item(i, 7) = ValFS(txtSetQty.Text)
+                fgS2Item(i, fgS2Item_Qty) = ValFS(txtSetQty.Text)
             Else
                 fgS2Item.RemoveItem(i)
             End If
@@ -585,8 +569,7 @@ ErrProc:
 
         '   定義內部變數
         Dim i As Integer
-        Dim sMsg As String = ""
-        Dim sKPtype As String = ""
+        Dim sSelectFlag As String = ""
 
         Dim vQty As Integer
 
@@ -601,10 +584,10 @@ ErrProc:
         mvLevel = -1
 
         For i = fgS2Item.Rows - 1 To 1 Step -1
-            sKPtype = fgS2Item.Item(i, 4)
-            If sKPtype = "F" Then
+            sSelectFlag = fgS2Item.Item(i, fgS2Item_SELECTFLAG)
+            If sSelectFlag = "F" Then
                 '   "F"表示超過數量，必須容許補足數量
-                fgS2Item(i, 7) = ValFS(txtSetQty.Text)
+                fgS2Item(i, fgS2Item_Qty) = ValFS(txtSetQty.Text)
             Else
                 fgS2Item.RemoveItem(i)
             End If
@@ -634,7 +617,6 @@ ErrProc:
         On Error GoTo ErrProc
 
         '   定義臨時變數
-        Dim sIdx As String
         Dim iIdx As Integer
         Dim sNum As String
         Dim bCheckMaxItem As Boolean = False
@@ -646,8 +628,7 @@ ErrProc:
         If msAddS2ItemSplit = "Y" Then GoTo ExitProc
 
         '   取Index
-        sIdx = RightFS(obj.Name, 2)
-        iIdx = CInt(ValFS(sIdx)) - 1
+        iIdx = CInt(ValFS(RightFS(obj.Name, 2))) - 1
 
         '   輸入數量
         '   這裡只能輸入,不再有刪除的功能

@@ -159,7 +159,7 @@ Partial Class fmSetAuto
         Me.lblItemName.AutoSize = True
         Me.lblItemName.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.lblItemName.Font = New System.Drawing.Font("新細明體", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
-        Me.lblItemName.Location = New System.Drawing.Point(375, fgS2Item_GroupName)
+        Me.lblItemName.Location = New System.Drawing.Point(375, 11)
         Me.lblItemName.Name = "lblItemName"
         Me.lblItemName.Size = New System.Drawing.Size(89, 19)
         Me.lblItemName.TabIndex = 5
@@ -205,7 +205,7 @@ Partial Class fmSetAuto
         '
         Me.Label1.AutoSize = True
         Me.Label1.Font = New System.Drawing.Font("新細明體", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
-        Me.Label1.Location = New System.Drawing.Point(fgS2Item_ItemCode, fgS2Item_GroupName)
+        Me.Label1.Location = New System.Drawing.Point(10, 11)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(89, 19)
         Me.Label1.TabIndex = 0
@@ -285,7 +285,7 @@ Partial Class fmSetAuto
         '
         Me.chkOrderS2.AutoSize = True
         Me.chkOrderS2.Font = New System.Drawing.Font("新細明體", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
-        Me.chkOrderS2.Location = New System.Drawing.Point(fgS2Item_ItemCode, fgS2Item_Price2)
+        Me.chkOrderS2.Location = New System.Drawing.Point(10, 13)
         Me.chkOrderS2.Name = "chkOrderS2"
         Me.chkOrderS2.Size = New System.Drawing.Size(104, 23)
         Me.chkOrderS2.TabIndex = 0
@@ -358,7 +358,7 @@ Partial Class fmSetAuto
         Me.pnlMain.Location = New System.Drawing.Point(0, 42)
         Me.pnlMain.Name = "pnlMain"
         Me.pnlMain.Size = New System.Drawing.Size(691, 476)
-        Me.pnlMain.TabIndex = fgS2Item_Price2
+        Me.pnlMain.TabIndex = 13
         '
         'txtQty30
         '
@@ -816,7 +816,7 @@ Partial Class fmSetAuto
         Me.cmdItem08.Location = New System.Drawing.Point(118, 98)
         Me.cmdItem08.Name = "cmdItem08"
         Me.cmdItem08.Size = New System.Drawing.Size(112, 65)
-        Me.cmdItem08.TabIndex = fgS2Item_S2SetQty
+        Me.cmdItem08.TabIndex = 14
         Me.cmdItem08.Text = "Button1"
         Me.cmdItem08.UseVisualStyleBackColor = False
         '
@@ -827,7 +827,7 @@ Partial Class fmSetAuto
         Me.txtQty07.Location = New System.Drawing.Point(4, 159)
         Me.txtQty07.Name = "txtQty07"
         Me.txtQty07.Size = New System.Drawing.Size(112, 27)
-        Me.txtQty07.TabIndex = fgS2Item_Price2
+        Me.txtQty07.TabIndex = 13
         Me.txtQty07.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'cmdItem07
@@ -836,7 +836,7 @@ Partial Class fmSetAuto
         Me.cmdItem07.Location = New System.Drawing.Point(4, 97)
         Me.cmdItem07.Name = "cmdItem07"
         Me.cmdItem07.Size = New System.Drawing.Size(112, 65)
-        Me.cmdItem07.TabIndex = fgS2Item_ItemNote
+        Me.cmdItem07.TabIndex = 12
         Me.cmdItem07.Text = "Button1"
         Me.cmdItem07.UseVisualStyleBackColor = False
         '
@@ -848,7 +848,7 @@ Partial Class fmSetAuto
         Me.txtQty06.Margin = New System.Windows.Forms.Padding(0)
         Me.txtQty06.Name = "txtQty06"
         Me.txtQty06.Size = New System.Drawing.Size(112, 27)
-        Me.txtQty06.TabIndex = fgS2Item_GroupName
+        Me.txtQty06.TabIndex = 11
         Me.txtQty06.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'cmdItem06
@@ -857,7 +857,7 @@ Partial Class fmSetAuto
         Me.cmdItem06.Location = New System.Drawing.Point(574, 6)
         Me.cmdItem06.Name = "cmdItem06"
         Me.cmdItem06.Size = New System.Drawing.Size(112, 65)
-        Me.cmdItem06.TabIndex = fgS2Item_ItemCode
+        Me.cmdItem06.TabIndex = 10
         Me.cmdItem06.Text = "Button1"
         Me.cmdItem06.UseVisualStyleBackColor = False
         '

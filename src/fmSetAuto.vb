@@ -24,7 +24,6 @@ Partial Public Class fmSetAuto
 
     Private mvSetItemType As String
     Private mvLevel As Integer
-    Private mvItemQty As Integer
 
     '   fgS2Item
     Private Const fgS2Item_ItemNo As Integer = 0
@@ -50,10 +49,6 @@ Partial Public Class fmSetAuto
     Private Const fgItemSetLevel_Type As Integer = 3
     Private Const fgItemSetLevel_FixItem As Integer = 4
 
-    ''' <summary>
-    ''' This is the only public field on the form, so code outside it can read or change it
-    ''' directly.
-    ''' </summary>
     Public mvS2Count As Integer
 
     'Form overrides dispose to clean up the component list.
