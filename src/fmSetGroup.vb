@@ -8,7 +8,6 @@ Public Class fmSetGroup
     Private mvGroupType As String
     Private mbCancel As Boolean    '是否取消(TRUE=取消，FALSE=否)
     Private mvDispGroupByNo As String 'KP单号分类显示
-    Private mbDispKPType As Boolean
 
     ''*************************************************************************************************
     ''*************************************************************************************************
@@ -34,8 +33,7 @@ Public Class fmSetGroup
     Dim mvPages As Integer '总页次
 
     ''' <summary>
-    ''' DisplayItem and the page count also use a literal 30, so change them together with this
-    ''' constant and the 30 buttons.
+    ''' Number of item buttons on one page (cmdItem01 to cmdItem30).
     ''' </summary>
     Const c_PageCount = 30
     ''' <summary>
@@ -43,15 +41,11 @@ Public Class fmSetGroup
     ''' </summary>
     Public TotalCount As Integer
 
-    Function ShowForm(ByVal mvItemNo As String, ByVal pvItemName As String, ByVal pvItemType As String, ByVal pvPrice As Decimal, ByVal pvCtrlFlag As String, ByRef pFG As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
+    Function ShowForm(ByVal pvItemNo As String, ByVal pvItemName As String, ByVal pvItemType As String, ByVal pvPrice As Decimal, ByVal pvCtrlFlag As String, ByRef pFG As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
         '显示画面---ItemType 品项类型-----要显示的品项类型
         On Error GoTo ErrorHandler
-        Dim ii As Integer, grr As Integer
-        Dim SQLStr As String
+        Dim ii As Integer, vFGRow As Integer
         Dim rsA As FitsRS
-        Dim vTypeNo As String
-        Dim vItemNo As String
-        Dim vAutoItem As Integer  'AutoKey
         Dim vItemName As String
         Dim vItemCode As String
         Dim vImgFile As String    '图片名称
@@ -59,17 +53,13 @@ Public Class fmSetGroup
         Dim vKey As String
         Dim vKPtype As String
         Dim vKPName As String
-        Dim vDefQty As Decimal
         Dim vItemType As String   'ItemType:A1
         Dim lvAutoIndex As Integer 'AutoIndex
         Dim lvTypeNo As Integer
         Dim lvCurNo As Integer
-        Dim lvAutoKey As Integer
+        Dim lvQty As Integer
         TotalCount = 0
         mvPage = 1 '第一页
-
-        Dim rtnValue As Boolean
-        rtnValue = False
 
         ' This stays True unless cmdOK runs, so Cancel or closing the window makes the call return
         ' False.
@@ -149,57 +139,57 @@ Public Class fmSetGroup
             vKPtype = rsA("KPtype") & ""
 
             ' For example, CtrlFlag "S", item "5" and serial 12 give "S005012".
-            vKey = pvCtrlFlag & bmBase.FormatFS(mvItemNo, "000") & bmBase.FormatFS(ii, "000")
+            vKey = pvCtrlFlag & bmBase.FormatFS(pvItemNo, "000") & bmBase.FormatFS(ii, "000")
 
             If Not FitsDB.goFC.GetCodeDscp("KPTYPE", vKPtype, vKPName) Then
                 vKPName = vKPtype
             End If
 
-            lvAutoKey = 0
+            lvQty = 0
 
             ' This restores the quantity already ordered for this item. The caller's grid is
             ' matched on the item name in column 1 and the group name in column 11, and its column
             ' 7 holds the quantity.
             If pFG.Rows > 1 Then
-                grr = pFG.FindRow(vItemName, 1, 1)
+                vFGRow = pFG.FindRow(vItemName, 1, fgS2Item_ItemName)
 
-                Do While grr > 0
-                    If pvItemName = pFG(grr, fgS2Item_GroupName) Then
-                        lvAutoKey = bmBase.ValFS(pFG(grr, 7))
+                Do While vFGRow > 0
+                    If pvItemName = pFG(vFGRow, fgS2Item_GroupName) Then
+                        lvQty = bmBase.ValFS(pFG(vFGRow, fgS2Item_Qty))
                         Exit Do
                     End If
 
-                    grr = pFG.FindRow(vItemName, grr + 1, 1)
+                    vFGRow = pFG.FindRow(vItemName, vFGRow + 1, fgS2Item_ItemName)
                 Loop
             End If
 
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-            Dim gg As String
+            Dim vRowText As String
 
-            gg = ""
+            vRowText = ""
             ' The field order must match the fgS2Item_ constants, because DisplayItem and the
             ' click handlers read columns by index. Column 4 has no constant.
-            gg = gg & ii & vbTab                           '0  序号
-            gg = gg & vItemName & vbTab                              '1  品名
-            gg = gg & vPrice & vbTab                                '2  单价
-            gg = gg & vKPtype & vbTab                              '3  列印
-            gg = gg & "V" & vbTab                                    '4  ShowType
+            vRowText = vRowText & ii & vbTab                           '0  序号
+            vRowText = vRowText & vItemName & vbTab                              '1  品名
+            vRowText = vRowText & vPrice & vbTab                                '2  单价
+            vRowText = vRowText & vKPtype & vbTab                              '3  列印
+            vRowText = vRowText & "V" & vbTab                                    '4  ShowType
             If vItemType = "A1" Then
-                gg = gg & vItemType & vbTab                          '5  ItemType:A1 点餐品项
+                vRowText = vRowText & vItemType & vbTab                          '5  ItemType:A1 点餐品项
             Else
-                gg = gg & "S2" & vbTab                               '5  ItemType:A1 点餐品项
+                vRowText = vRowText & "S2" & vbTab                               '5  ItemType:A1 点餐品项
             End If
-            gg = gg & vKPName & vbTab                               '6  列印名称
-            gg = gg & lvAutoKey & vbTab                             '7  AutoKey
-            gg = gg & vKey & vbTab                                   '8  钥匙
-            gg = gg & pvCtrlFlag & vbTab
-            gg = gg & vItemCode & vbTab
-            gg = gg & pvItemName & vbTab
-            gg = gg & vImgFile                                 '12 图片名称
-            fgS2Item.AddItem(gg)     '加入catalog
+            vRowText = vRowText & vKPName & vbTab                               '6  列印名称
+            vRowText = vRowText & lvQty & vbTab                             '7  Qty
+            vRowText = vRowText & vKey & vbTab                                   '8  钥匙
+            vRowText = vRowText & pvCtrlFlag & vbTab
+            vRowText = vRowText & vItemCode & vbTab
+            vRowText = vRowText & pvItemName & vbTab
+            vRowText = vRowText & vImgFile                                 '12 图片名称
+            fgS2Item.AddItem(vRowText)     '加入catalog
 
             ' TotalCount starts from the quantities restored from pFG, not from zero.
-            TotalCount = TotalCount + lvAutoKey
+            TotalCount = TotalCount + lvQty
 
             rsA.MoveNext()
 
@@ -208,9 +198,9 @@ Public Class fmSetGroup
         txtSetQty.Text = CStr(TotalCount)
         ' Pages are taken from the last serial, not the row count. For example, serial 31 gives 31
         ' \ 30 = 1, plus 1 for the remainder, so 2 pages.
-        mvPages = ii \ 30
+        mvPages = ii \ c_PageCount
         If (ii Mod c_PageCount > 0) Then
-            mvPages = Int(mvPages) + 1
+            mvPages = mvPages + 1
         End If
 
         If mvPages = 1 Then
@@ -240,15 +230,12 @@ ErrorHandler:
         Resume needExit
     End Function
 
-    Function ShowFormType(ByVal mvItemNo As String, ByVal pvItemName As String, ByVal pvItemType As String, ByVal pvPrice As Decimal, ByVal pvCtrlFlag As String, ByRef pFG As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
+    Function ShowFormType(ByVal pvItemNo As String, ByVal pvItemName As String, ByVal pvItemType As String, ByVal pvPrice As Decimal, ByVal pvCtrlFlag As String, ByRef pFG As C1.Win.C1FlexGrid.Classic.C1FlexGridClassic) As Boolean
         '显示画面---ItemType 品项类型-----要显示的品项类型
         On Error GoTo ErrorHandler
-        Dim ii As Integer, grr As Integer
-        Dim SQLStr As String
+        Dim ii As Integer, vFGRow As Integer
         Dim rsA As FitsRS
         Dim vTypeNo As String
-        Dim vItemNo As String
-        Dim vAutoItem As Integer  'AutoKey
         Dim vItemName As String
         Dim vItemCode As String
         Dim vImgFile As String    '图片名称
@@ -256,17 +243,13 @@ ErrorHandler:
         Dim vKey As String
         Dim vKPtype As String
         Dim vKPName As String
-        Dim vDefQty As Decimal
         Dim vItemType As String   'ItemType:A1
         Dim lvAutoIndex As Integer 'AutoIndex
         Dim lvTypeNo As Integer
         Dim lvCurNo As Integer
-        Dim lvAutoKey As Integer
+        Dim lvQty As Integer
         TotalCount = 0
         mvPage = 1 '第一页
-
-        Dim rtnValue As Boolean
-        rtnValue = False
 
         mbCancel = True
 
@@ -282,10 +265,10 @@ ErrorHandler:
         fgS2Item.Cols = 13
 
         ' The first character of pvItemType is dropped, and the rest is used as the TypeNo.
-        Dim vTR02 As Object = Mid(pvItemType, 2)
+        vTypeNo = Mid(pvItemType, 2)
         vSQL = "SELECT *  "
         vSQL = vSQL & " From MENUITEM "
-        vSQL = vSQL & " where TypeNo = " & QuotStr(vTR02, False)
+        vSQL = vSQL & " where TypeNo = " & QuotStr(vTypeNo, False)
         vSQL = vSQL & " order by typeno , itemno , itemName "
 
         rsA = FitsDB.goFC.Execute(vSQL, 0)
@@ -332,59 +315,59 @@ ErrorHandler:
 
             vKPtype = rsA("KPtype") & ""
 
-            vKey = pvCtrlFlag & bmBase.FormatFS(mvItemNo, "000") & bmBase.FormatFS(ii, "000")
+            vKey = pvCtrlFlag & bmBase.FormatFS(pvItemNo, "000") & bmBase.FormatFS(ii, "000")
 
             If Not FitsDB.goFC.GetCodeDscp("KPTYPE", vKPtype, vKPName) Then
                 vKPName = vKPtype
             End If
 
-            lvAutoKey = 0
+            lvQty = 0
 
             If pFG.Rows > 1 Then
-                grr = pFG.FindRow(vItemName, 1, 1)
+                vFGRow = pFG.FindRow(vItemName, 1, fgS2Item_ItemName)
 
-                Do While grr > 0
-                    If pvItemName = pFG(grr, fgS2Item_GroupName) Then
-                        lvAutoKey = bmBase.ValFS(pFG(grr, 7))
+                Do While vFGRow > 0
+                    If pvItemName = pFG(vFGRow, fgS2Item_GroupName) Then
+                        lvQty = bmBase.ValFS(pFG(vFGRow, fgS2Item_Qty))
                         Exit Do
                     End If
 
-                    grr = pFG.FindRow(vItemName, grr + 1, 1)
+                    vFGRow = pFG.FindRow(vItemName, vFGRow + 1, fgS2Item_ItemName)
                 Loop
             End If
 
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-            Dim gg As String
+            Dim vRowText As String
 
-            gg = ""
-            gg = gg & ii & vbTab                           '0  序号
-            gg = gg & vItemName & vbTab                              '1  品名
-            gg = gg & vPrice & vbTab                                '2  单价
-            gg = gg & vKPtype & vbTab                              '3  列印
-            gg = gg & "V" & vbTab                                    '4  ShowType
+            vRowText = ""
+            vRowText = vRowText & ii & vbTab                           '0  序号
+            vRowText = vRowText & vItemName & vbTab                              '1  品名
+            vRowText = vRowText & vPrice & vbTab                                '2  单价
+            vRowText = vRowText & vKPtype & vbTab                              '3  列印
+            vRowText = vRowText & "V" & vbTab                                    '4  ShowType
             If vItemType = "A1" Then
-                gg = gg & vItemType & vbTab                          '5  ItemType:A1 点餐品项
+                vRowText = vRowText & vItemType & vbTab                          '5  ItemType:A1 点餐品项
             Else
-                gg = gg & "S2" & vbTab                               '5  ItemType:A1 点餐品项
+                vRowText = vRowText & "S2" & vbTab                               '5  ItemType:A1 点餐品项
             End If
-            gg = gg & vKPName & vbTab                               '6  列印名称
-            gg = gg & lvAutoKey & vbTab                             '7  AutoKey
-            gg = gg & vKey & vbTab                                   '8  钥匙
-            gg = gg & pvCtrlFlag & vbTab
-            gg = gg & vItemCode & vbTab
-            gg = gg & pvItemName & vbTab
-            gg = gg & vImgFile                                 '12 图片名称
-            fgS2Item.AddItem(gg)     '加入catalog
+            vRowText = vRowText & vKPName & vbTab                               '6  列印名称
+            vRowText = vRowText & lvQty & vbTab                             '7  Qty
+            vRowText = vRowText & vKey & vbTab                                   '8  钥匙
+            vRowText = vRowText & pvCtrlFlag & vbTab
+            vRowText = vRowText & vItemCode & vbTab
+            vRowText = vRowText & pvItemName & vbTab
+            vRowText = vRowText & vImgFile                                 '12 图片名称
+            fgS2Item.AddItem(vRowText)     '加入catalog
 
-            TotalCount = TotalCount + lvAutoKey
+            TotalCount = TotalCount + lvQty
 
             rsA.MoveNext()
         Loop
 
         txtSetQty.Text = CStr(TotalCount)
-        mvPages = ii \ 30
+        mvPages = ii \ c_PageCount
         If (ii Mod c_PageCount > 0) Then
-            mvPages = Int(mvPages) + 1
+            mvPages = mvPages + 1
         End If
 
         If mvPages = 1 Then
@@ -420,17 +403,12 @@ ErrorHandler:
 
     Private Function DisplayItem() As Boolean
         On Error GoTo ErrorHandler
-        Dim iItemNo As Integer
+        Dim iSlot As Integer
         Dim iStartAutoKey As Integer
         Dim iEndAutoKey As Integer
-        Dim ii As Integer, i As Integer, NewR As Integer
-        Dim vMsg As String
+        Dim ii As Integer, NewR As Integer
         Dim vItemCode As String
         Dim vItemColor As String
-        Dim vRow As Integer
-        Dim rFlag As Boolean
-        Dim v_AutoIndex As String
-        Dim iQty As Integer, iStage As Integer
         DisplayItem = False
 
         ' Out-of-range pages leave the current buttons untouched.
@@ -440,42 +418,42 @@ ErrorHandler:
 
         ClearItem()
 
-        iItemNo = 0  '品号
+        iSlot = 0
 
         ' Page p covers serials (p-1)*30+1 to p*30, so page 2 is 31 to 60.
-        iStartAutoKey = (mvPage - 1) * 30 + 1
-        iEndAutoKey = mvPage * 30
+        iStartAutoKey = (mvPage - 1) * c_PageCount + 1
+        iEndAutoKey = mvPage * c_PageCount
 
         For ii = iStartAutoKey To iEndAutoKey
             ' Row 0 is the header, so only a result of 1 or more is an item. Serials with no row
             ' leave their slot hidden by ClearItem.
-            NewR = fgS2Item.FindRow(CStr(ii), 1, 0)
+            NewR = fgS2Item.FindRow(CStr(ii), 1, fgS2Item_ItemNo)
             If NewR >= 1 Then
                 ' This maps the serial to a slot from 0 to 29. Serial 30 goes to 29, and serial 31
                 ' goes to 0.
-                Select Case (ii Mod 30)
+                Select Case (ii Mod c_PageCount)
                     Case 0
-                        iItemNo = 29
+                        iSlot = 29
                     Case Else
-                        iItemNo = ii Mod 30 - 1
+                        iSlot = ii Mod c_PageCount - 1
                 End Select
-                mButtonList.Item(iItemNo).Text = fgS2Item(NewR, 1)
-                mButtonList.Item(iItemNo).Visible = True
-                mButtonList.Item(iItemNo).Tag = ValFS(fgS2Item(NewR, 0))
+                mButtonList.Item(iSlot).Text = fgS2Item(NewR, fgS2Item_ItemName)
+                mButtonList.Item(iSlot).Visible = True
+                mButtonList.Item(iSlot).Tag = ValFS(fgS2Item(NewR, fgS2Item_ItemNo))
 
-                mQtyTextList.Item(iItemNo).Visible = True
+                mQtyTextList.Item(iSlot).Visible = True
                 ' The quantity box Tag carries the item price.
-                mQtyTextList.Item(iItemNo).Tag = ValFS(fgS2Item(NewR, 2))
+                mQtyTextList.Item(iSlot).Tag = ValFS(fgS2Item(NewR, fgS2Item_Price))
                 If ValFS(fgS2Item(NewR, fgS2Item_Qty)) = 0 Then
-                    mQtyTextList.Item(iItemNo).Text = ""
+                    mQtyTextList.Item(iSlot).Text = ""
                 Else
-                    mQtyTextList.Item(iItemNo).Text = ValFS(fgS2Item(NewR, fgS2Item_Qty))
+                    mQtyTextList.Item(iSlot).Text = ValFS(fgS2Item(NewR, fgS2Item_Qty))
                 End If
 
                 ' The hidden box carries the KPType that the item click handler checks for a
                 ' leading "-".
-                mKPtypeList.Item(iItemNo).Tag = fgS2Item(NewR, fgS2Item_KPType)
-                mKPtypeList.Item(iItemNo).Text = fgS2Item(NewR, 6)
+                mKPtypeList.Item(iSlot).Tag = fgS2Item(NewR, fgS2Item_KPType)
+                mKPtypeList.Item(iSlot).Text = fgS2Item(NewR, fgS2Item_KPName)
 
                 vItemColor = fgS2Item(NewR, fgS2Item_Color)
                 vItemCode = fgS2Item(NewR, fgS2Item_ItemCode)
@@ -483,25 +461,25 @@ ErrorHandler:
                 ' A value starting with "&" is translated as a color, with LightGreen as the
                 ' fallback. Otherwise a one-letter ItemCode picks the color.
                 If LeftFS(vItemColor, 1) = "&" Then
-                    mButtonList.Item(iItemNo).BackColor = TransLateColor(vItemColor, Color.LightGreen)
+                    mButtonList.Item(iSlot).BackColor = TransLateColor(vItemColor, Color.LightGreen)
                 Else
                     Select Case vItemCode
                         Case "R"
-                            mButtonList.Item(iItemNo).BackColor = Color.Red
+                            mButtonList.Item(iSlot).BackColor = Color.Red
                         Case "G"
-                            mButtonList.Item(iItemNo).BackColor = Color.Green
+                            mButtonList.Item(iSlot).BackColor = Color.Green
                         Case "Y"
-                            mButtonList.Item(iItemNo).BackColor = Color.Yellow
+                            mButtonList.Item(iSlot).BackColor = Color.Yellow
                         Case "B"
-                            mButtonList.Item(iItemNo).BackColor = Color.Blue
+                            mButtonList.Item(iSlot).BackColor = Color.Blue
                         Case "W"
-                            mButtonList.Item(iItemNo).BackColor = Color.White
+                            mButtonList.Item(iSlot).BackColor = Color.White
                         Case "C"
-                            mButtonList.Item(iItemNo).BackColor = Color.Cyan
+                            mButtonList.Item(iSlot).BackColor = Color.Cyan
                         Case "M"
-                            mButtonList.Item(iItemNo).BackColor = Color.Magenta
+                            mButtonList.Item(iSlot).BackColor = Color.Magenta
                         Case Else
-                            mButtonList.Item(iItemNo).BackColor = lblItemName.BackColor
+                            mButtonList.Item(iSlot).BackColor = lblItemName.BackColor
                     End Select
                 End If
             End If
@@ -663,8 +641,6 @@ ErrorHandler:
         Dim v_Btn As Button = TryCast(sender, Button)
         Dim vBtnIndex As Integer
         Dim sIndex As String
-        Dim vQty As Integer
-        Dim vMsg As String
 
         ' This relies on every button name ending in two digits from 01 to 30.
         sIndex = bmBase.RightFS(v_Btn.Name, 2)
@@ -673,8 +649,7 @@ ErrorHandler:
 
         ' A KPType starting with "-" marks the item as not for sale, and the tap is refused.
         If bmBase.LeftFS(mKPtypeList.Item(vBtnIndex).Tag, 1) = "-" Then
-            vMsg = "本品項已暫停出售..."
-            frmMsg.ShowMsg(vMsg, "", False)
+            frmMsg.ShowMsg("本品項已暫停出售...", "", False)
             Exit Sub
         End If
 
@@ -684,7 +659,7 @@ ErrorHandler:
 
         ' The row is found by the item name in column 1, so items with the same name update the
         ' first matching row.
-        Dim iRow As Integer = fgS2Item.FindRow(mButtonList.Item(vBtnIndex).Text, 1, 1)
+        Dim iRow As Integer = fgS2Item.FindRow(mButtonList.Item(vBtnIndex).Text, 1, fgS2Item_ItemName)
 
         fgS2Item(iRow, fgS2Item_Qty) = bmBase.ValFS(mQtyTextList.Item(vBtnIndex).Text)
 
@@ -727,7 +702,7 @@ ErrorHandler:
 
             ' The grid quantity is kept in step with the box, so a page change redisplays the same
             ' count.
-            Dim iRow = fgS2Item.FindRow(mButtonList.Item(vTextIndex).Text, 1, 1)
+            Dim iRow = fgS2Item.FindRow(mButtonList.Item(vTextIndex).Text, 1, fgS2Item_ItemName)
             fgS2Item(iRow, fgS2Item_Qty) = bmBase.ValFS(mQtyTextList.Item(vTextIndex).Text)
         End If
 

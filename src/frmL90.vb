@@ -5,7 +5,6 @@ Public Class frmL90
     Dim mvPrintLabelAddSeq As String
     Dim mvPrintLabelTakeOut
     Dim mvKPLabelFontSize As Single
-    Dim mvHRemark As String
     Dim mvKPLabelNoPrice As String
     Dim mvSlipRemark1 As String
     Dim mvXLT, mvYLT, mvWidth, mvHeight As Integer
@@ -18,7 +17,7 @@ Public Class frmL90
         Dim i As Integer
         Dim vCount As String
         Dim vRemark As String
-        Dim vItemNote As String
+        Dim vItemName As String
         Dim vPriceCap As String
         Dim vData
         XBTP40 = False
@@ -26,13 +25,13 @@ Public Class frmL90
         If pvPriceCap = "" Then
             vPriceCap = ""
         Else
-            vPriceCap = "" & pvPriceCap & ""
+            vPriceCap = "" & pvPriceCap
         End If
-        vItemNote = pvItemName
+        vItemName = pvItemName
         With vsp
             .FontName = "新細明體"
             For i = 1 To pvCount
-                .TextAlign = 6
+                .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterMiddle
                 ' Only the first label of the whole run reuses the current page. pvPrintCount
                 ' carries the number already printed by earlier calls, so each later label starts
                 ' a new page.
@@ -63,22 +62,21 @@ Public Class frmL90
                 .FontBold = False
                 .CtlText = "[" + LeftFS(pvTblName, 6) + "]"
                 vRemark = pvItemNote
-                vData = vItemNote
+                vData = vItemName
                 If vPriceCap <> "" Then
                     vData = vData & "[" & vPriceCap & "]"
                 End If
                 If vRemark <> "" Then
                     vData = vData & " " & vRemark
                 End If
-                If mvKPLabelNoPrice = "Y" Then
-                Else
+                If mvKPLabelNoPrice <> "Y" Then
                     vData = vData & " $" & pvPrice
                 End If
                 vData = vData & ";"
                 .CurrentY = 350
                 .CurrentX = 0
                 .FontSize = mvKPLabelFontSize
-                .TextAlign = 6
+                .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterMiddle
                 ' A single fixed-width column of 2200 makes long item text wrap inside the label
                 ' width.
                 .AddTable("<2200;", "", CStr(vData), "", "", False)
@@ -91,7 +89,7 @@ Public Class frmL90
                 .FontSize = 9
                 .CurrentX = 0
                 .FontBold = False
-                .TextAlign = 6
+                .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterMiddle
                 If mvSlipRemark1 = "" Then
                     vData = "" & pvTblName
                     .CtlText = vData
@@ -118,7 +116,6 @@ PrintLabel_Err:
         On Error GoTo PrintLabel_Err
         Dim i As Integer
         Dim vCnt As Integer
-        Dim vLog As String
         Dim vCount, vData As String
         Dim vItem As String
         Dim vPriceCap As String
@@ -131,24 +128,23 @@ PrintLabel_Err:
         End If
         vItem = pvItemName & vPriceCap
         With vsp
-            .TextAlign = 6
+            .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterMiddle
             vCnt = pvCount
             ' A count below 1 is logged, and the loop then prints nothing, but the function still
             ' returns True.
             If vCnt < 1 Then
-                vLog = "pvCount:" & pvCount
-                Call WriteLog(vLog)
+                Call WriteLog("pvCount:" & pvCount)
             End If
             For i = 1 To vCnt
                 ' Converted numerically, so a text print count still adds instead of joining as
                 ' strings.
-                If (CDec(i) + ValFS(pvPrintCount)) > 1 Then
+                If (i + ValFS(pvPrintCount)) > 1 Then
                     .NewPage()
                 End If
                 .CurrentY = 0
                 .CurrentX = 0
                 .FontBold = False
-                vCount = CDec(i) + ValFS(pvPrintCount) & "/" & pvTotalCount
+                vCount = i + ValFS(pvPrintCount) & "/" & pvTotalCount
                 '列印標籤
                 .FontSize = 9
                 vData = " " & pvCheckNo & "-" & _T("數", "") & "." & vCount & "    " & Format(Now, "MM/dd")
@@ -211,7 +207,7 @@ PrintLabel_Err:
         End If
         vItem = pvItemName & vPriceCap
         With vsp
-            .TextAlign = 6
+            .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterMiddle
             vCnt = pvCount
             For i = 1 To vCnt
                 If i + pvPrintCount > 1 Then
@@ -257,7 +253,7 @@ PrintLabel_Err:
                 .CurrentX = 0
                 .FontSize = 10
 
-                .TextAlign = 6
+                .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterMiddle
                 ' PrintLabelAddSeq "Y" takes precedence over SlipRemark1 for the bottom line.
                 If mvPrintLabelAddSeq = "Y" Then
                     vData = "[" & pvTblName & "] " & pvCheckNo
@@ -302,7 +298,7 @@ PrintLabel_Err:
         With vsp
             .FontName = _T("新細明體", "")
             For i = 1 To pvCount
-                .TextAlign = 6
+                .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterMiddle
                 If i + pvPrintCount > 1 Then
                     .NewPage()
                 End If
@@ -331,8 +327,7 @@ PrintLabel_Err:
                 Else
                     vData = vItem & " [" & vRemark & "]"
                 End If
-                If mvKPLabelNoPrice = "Y" Then
-                Else
+                If mvKPLabelNoPrice <> "Y" Then
                     vData = vData & " $" & pvPrice
                 End If
                 .FontSize = mvKPLabelFontSize
@@ -343,7 +338,7 @@ PrintLabel_Err:
                 .CurrentY = .PageHeight - 330
                 .CurrentX = 0
                 .FontSize = 10
-                .TextAlign = 6
+                .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterMiddle
                 If mvPrintLabelAddSeq = "Y" Then
                     vData = "[" & pvTblName & "] " & pvCheckNo
                     .CtlText = vData
@@ -371,13 +366,13 @@ PrintLabel_Err:
     Public Function GetA1items(ByRef pRST As FitsRS, ByVal pvPrintSNo As String, _
                                ByRef pvA1Amt As Integer) As String
         On Error GoTo ProcErr
-        Dim vRemark, vRnoS
+        Dim vRemark, vA1T1
         Dim vQty, vPrice As Object
         Dim vA1Type
         Dim vRNo
         GetA1items = ""
         vRNo = pRST!RNo
-        vRnoS = ""
+        vA1T1 = ""
         ' Walks forward from the current row and takes every directly following A1, T1, AN or TN
         ' row as an add-on of the current item, stopping at the first row of any other type.
         While Not pRST.EOF
@@ -399,9 +394,9 @@ PrintLabel_Err:
                             vRemark = "-" & vRemark
                         End If
                         If vQty > 1 Then
-                            vRnoS = vRnoS & "/" & pRST!ItemName & "*" & vQty & vRemark
+                            vA1T1 = vA1T1 & "/" & pRST!ItemName & "*" & vQty & vRemark
                         Else
-                            vRnoS = vRnoS & "/" & pRST!ItemName & vRemark
+                            vA1T1 = vA1T1 & "/" & pRST!ItemName & vRemark
                         End If
                         If vPrice <> 0 Then
                             ' pvA1Amt is ByRef and only added to, so the caller must start it at
@@ -423,8 +418,8 @@ PrintLabel_Err:
                 End Select
             End If
         End While
-        If vRnoS <> "" Then
-            GetA1items = vRnoS
+        If vA1T1 <> "" Then
+            GetA1items = vA1T1
         End If
 
         On Error Resume Next
@@ -447,7 +442,7 @@ ProcErr:
         Dim Qty As Object
         Dim ItemName, ItemType, ListNo, vData As Object
         Dim DelMark, ServType, TblSeq As Object
-        Dim vA1Pos, OrderUserID, vA1T1, vA1Amt, vScnTime As Object
+        Dim vSugarPos, OrderUserID, vA1T1, vA1Amt, vScnTime As Object
         PrintItem_LY9YP35 = False
         RNo = pRST!RNo
         OrderPID = "" & pRST!OrderPID
@@ -484,8 +479,7 @@ ProcErr:
             Call DoEvents()
             vData = TblName & "-" & TblSeq & "-"
             vData = vData & " " & pvPrintQty & "/" & pvTotalQty
-            If mvKPLabelNoPrice = "Y" Then
-            Else
+            If mvKPLabelNoPrice <> "Y" Then
                 vData = vData & " $" & Price
             End If
             .FontSize = 8
@@ -500,9 +494,9 @@ ProcErr:
             Remark = Replace(Remark, ".", "/")
             ' The two characters after the first "糖" are kept as vScnTime and printed beside the
             ' time at the bottom. For "少冰/糖15" that is "15".
-            vA1Pos = InStr(1, Remark, "糖")
-            If vA1Pos > 0 Then '處理糖份時間
-                vScnTime = Mid(Remark, vA1Pos + 1, 2)
+            vSugarPos = InStr(1, Remark, "糖")
+            If vSugarPos > 0 Then '處理糖份時間
+                vScnTime = Mid(Remark, vSugarPos + 1, 2)
             Else
                 vScnTime = ""
             End If
@@ -637,10 +631,10 @@ LocalError:
 
     Public Sub initForm()
         On Error GoTo InitErr
-        Dim vTMXLT As String
+        Dim vFontSize As String
         Dim vData
         initCaption(Me, False)
-        vTMXLT = ""
+        vFontSize = ""
 
         mvYLT = 100
         mvWidth = 3680
@@ -693,8 +687,8 @@ LocalError:
             mvSlipRemark1 = ""
         End If
         mvKPLabelFontSize = 12
-        If goFC.GetParamValue("PrintLabelFontSize", vTMXLT) Then
-            mvKPLabelFontSize = CSng(ValFS(vTMXLT))
+        If goFC.GetParamValue("PrintLabelFontSize", vFontSize) Then
+            mvKPLabelFontSize = CSng(ValFS(vFontSize))
         End If
         ' Values under 5 reset to 12, including 0 from a non-numeric setting.
         If mvKPLabelFontSize < 5 Then
@@ -714,7 +708,7 @@ InitErr:
         Me.Hide()
     End Sub
 
-    Private Sub frmTM88II_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmL90_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo LocalError
 
         Exit Sub
